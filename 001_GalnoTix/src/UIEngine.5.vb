@@ -44,7 +44,7 @@ Partial Module UIEngine
                 Try
                     File.Delete(cabfile(.TouchListBoxMain.SelectedIndex))
                 Catch ex As Exception
-                    MessageBox.Show("Error coult not remove " & listboxtitle_selecteditem, "", 0, 48, 0)
+                    MessageBox.Show("Error coult not remove " & listboxtitle_selecteditem, "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     .TouchListBoxMain.SelectedIndex = -1
                     .TouchListBoxMain.UpdateList()
                     Exit Sub
@@ -52,19 +52,19 @@ Partial Module UIEngine
 
                 Select Case ISOLangCode
                     Case "es"
-                        MessageBox.Show(listboxmain_selecteditem & " se ha eliminado", "", 0, 64, 0)
+                        MessageBox.Show(listboxmain_selecteditem & " se ha eliminado", "", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     Case "fr"
-                        MessageBox.Show(listboxmain_selecteditem & " a été supprimé.", "", 0, 64, 0)
+                        MessageBox.Show(listboxmain_selecteditem & " a été supprimé.", "", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     Case "de"
-                        MessageBox.Show(listboxmain_selecteditem & " wurde gelöscht", "", 0, 64, 0)
+                        MessageBox.Show(listboxmain_selecteditem & " wurde gelöscht", "", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     Case "nl"
-                        MessageBox.Show(listboxmain_selecteditem & " is verwijderd", "", 0, 64, 0)
+                        MessageBox.Show(listboxmain_selecteditem & " is verwijderd", "", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     Case "it"
-                        MessageBox.Show(listboxmain_selecteditem & " è stato eliminato", "", 0, 64, 0)
+                        MessageBox.Show(listboxmain_selecteditem & " è stato eliminato", "", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     Case "ru"
-                        MessageBox.Show(listboxmain_selecteditem & " был удален", "", 0, 64, 0)
+                        MessageBox.Show(listboxmain_selecteditem & " был удален", "", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                     Case Else
-                        MessageBox.Show(listboxmain_selecteditem & " has been deleted", "", 0, 64, 0)
+                        MessageBox.Show(listboxmain_selecteditem & " has been deleted", "", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 End Select
 
                 ReDim cabfile(1)
@@ -143,19 +143,19 @@ Partial Module UIEngine
                     If noofrows < 1 Then
                         Select Case ISOLangCode
                             Case "es"
-                                MessageBox.Show("No hay resultados para: " & searchcab.TextBox1.Text, "", 0, 48, 0)
+                                MessageBox.Show("No hay resultados para: " & searchcab.TextBox1.Text, "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Case "fr"
-                                MessageBox.Show("Aucun résultat pour : " & searchcab.TextBox1.Text, "", 0, 48, 0)
+                                MessageBox.Show("Aucun résultat pour : " & searchcab.TextBox1.Text, "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Case "de"
-                                MessageBox.Show("Keine Ergebnisse für: " & searchcab.TextBox1.Text, "", 0, 48, 0)
+                                MessageBox.Show("Keine Ergebnisse für: " & searchcab.TextBox1.Text, "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Case "nl"
-                                MessageBox.Show("Er zijn geen resultaten voor: " & searchcab.TextBox1.Text, "", 0, 48, 0)
+                                MessageBox.Show("Er zijn geen resultaten voor: " & searchcab.TextBox1.Text, "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Case "it"
-                                MessageBox.Show("Nessun risultato per: " & searchcab.TextBox1.Text, "", 0, 48, 0)
+                                MessageBox.Show("Nessun risultato per: " & searchcab.TextBox1.Text, "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Case "ru"
-                                MessageBox.Show("Не результатов для: " & searchcab.TextBox1.Text, "", 0, 48, 0)
+                                MessageBox.Show("Не результатов для: " & searchcab.TextBox1.Text, "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Case Else
-                                MessageBox.Show("No results for: " & searchcab.TextBox1.Text, "", 0, 48, 0)
+                                MessageBox.Show("No results for: " & searchcab.TextBox1.Text, "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                         End Select
                         .CxProgressBar.FillValue = 0
                         .CxProgressBar.Visible = False
@@ -253,7 +253,7 @@ Partial Module UIEngine
                 Try
                     Process.Start("windows\iexplore.exe", "http://www.appcatalog.example/getcx.htm")
                 Catch ex As Exception
-                    MessageBox.Show("Go to " & vbCr & "www.appcatalog.example/getcx.htm" & vbCr & "to find out more", "Error opening internet explorer", 0, 48, 0)
+                    MessageBox.Show("Go to " & vbCr & "www.appcatalog.example/getcx.htm" & vbCr & "to find out more", "Error opening internet explorer", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 End Try
                 Exit Sub
             End If
@@ -639,22 +639,22 @@ Partial Module UIEngine
                     MyWriter.Close()
                     Select Case ISOLangCode
                         Case "es"
-                            MessageBox.Show("configuración guardada", "", 0, 0, 0)
+                            MessageBox.Show("configuración guardada", "", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
                         Case "fr"
-                            MessageBox.Show("Paramètres enregistrés", "", 0, 0, 0)
+                            MessageBox.Show("Paramètres enregistrés", "", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
                         Case "de"
-                            MessageBox.Show("Gespeicherten Einstellungen", "", 0, 0, 0)
+                            MessageBox.Show("Gespeicherten Einstellungen", "", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
                         Case "nl"
-                            MessageBox.Show("Opgeslagen instellingen", "", 0, 0, 0)
+                            MessageBox.Show("Opgeslagen instellingen", "", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
                         Case "it"
-                            MessageBox.Show("Impostazioni salvate", "", 0, 0, 0)
+                            MessageBox.Show("Impostazioni salvate", "", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
                         Case "ru"
-                            MessageBox.Show("Параметры сохранения", "", 0, 0, 0)
+                            MessageBox.Show("Параметры сохранения", "", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
                         Case Else
-                            MessageBox.Show("Settings saved", "", 0, 0, 0)
+                            MessageBox.Show("Settings saved", "", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
                     End Select
                 Catch ex As Exception
-                    MessageBox.Show("Error", "", 0, 48, 0)
+                    MessageBox.Show("Error", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 End Try
 
             End If

@@ -608,4 +608,15 @@ Partial Class UIForm
     Friend WithEvents LabelTitle As System.Windows.Forms.Label
     Friend WithEvents Button6 As System.Windows.Forms.Button
     Friend WithEvents TouchListBoxCats As mirabyte.Mobile.TouchControls.TouchListBox
+    Friend WithEvents CxButton1 As New CXControls.CXButton
+    Friend WithEvents CxButton2 As New CXControls.CXButton
+    Friend WithEvents CxButton3 As New CXControls.CXButton
+    Friend WithEvents CxButton4 As New CXControls.CXButton
+    Friend WithEvents CxButton5 As New CXControls.CXButton
+    Friend WithEvents CxButton6 As New CXControls.CXButton
+    Friend WithEvents CxAppButton1 As New CXControls.CXAppButton
+    Friend WithEvents CxAppButton2 As New CXControls.CXAppButton
+    Friend WithEvents CxAppButton3 As New CXControls.CXAppButton
+    Friend WithEvents CxAppButton4 As New CXControls.CXAppButton
+    Friend WithEvents CxAppButton5 As New CXControls.CXAppButton
 End Class
