@@ -12,6 +12,7 @@ Partial Module UIEngine
                 '' category listing ''
                 If .TouchListBoxMain.SelectedIndex = 0 Then
                     .Tag = "Cats"
+                    fill_cats()
                     UIsetupscreen()
                     option1_categories()
                     control1_close()
@@ -266,7 +267,10 @@ Partial Module UIEngine
                     Dim listitem As TouchListBox.TouchListItem
                     ReDim cabfile(1)
                     filecounter = 0
-                    If Not IO.Directory.Exists(storecabs) Then MessageBox.Show("Cannot find directory", "", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                    If Not IO.Directory.Exists(storecabs) Then
+                        MessageBox.Show("Cannot find directory", "", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                        Exit Sub
+                    End If
                     If scanfiles(storecabs) Then
                         .TouchListBoxMain.Items.Clear()
                         For i As Integer = 0 To filecounter - 1

@@ -44,7 +44,7 @@ Partial Module UIEngine
                 Try
                     File.Delete(cabfile(.TouchListBoxMain.SelectedIndex))
                 Catch ex As Exception
-                    MessageBox.Show("Error coult not remove " & listboxtitle_selecteditem, "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                    MessageBox.Show("Error coult not remove " & listboxmain_selecteditem, "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     .TouchListBoxMain.SelectedIndex = -1
                     .TouchListBoxMain.UpdateList()
                     Exit Sub
@@ -121,9 +121,9 @@ Partial Module UIEngine
 
                     If profile_license = "FREE / DEMO" Then
                         theSQL = "SELECT * FROM MainApps WHERE (Title LIKE @Search OR Description LIKE @Search) AND Visible='1'"
-                    ElseIf profile_license = "DEMO Only" Then
+                    ElseIf profile_license = "DEMO" Then
                         theSQL = "SELECT * FROM MainApps WHERE (Title LIKE @Search OR Description LIKE @Search) AND Visible='1' AND License='DEMO'"
-                    ElseIf profile_license = "FREE Only" Then
+                    ElseIf profile_license = "FREE" Then
                         theSQL = "SELECT * FROM MainApps WHERE (Title LIKE @Search OR Description LIKE @Search) AND Visible='1' AND License='FREE'"
                     Else
                         theSQL = "SELECT * FROM MainApps WHERE (Title LIKE @Search OR Description LIKE @Search) AND Visible='1'"

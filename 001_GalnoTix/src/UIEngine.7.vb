@@ -321,7 +321,7 @@ Partial Module UIEngine
 
                 'DISPLAY WALLPAPER LINK
                 Try
-                    Process.Start("windows\iexplore.exe", wallpaper_table.Tables("Wallpapers").Rows(wallpaperarray(form.TouchListBoxMain.SelectedIndex)).Item("Weblink"))
+                    Process.Start("windows\iexplore.exe", wallpaper_table.Tables("Wallpapers").Rows(wallpaperarray(form.TouchListBoxMain.SelectedIndex + 1)).Item("Weblink"))
                 Catch ex As Exception
                     MessageBox.Show("Error opening Internet Explorer")
                     

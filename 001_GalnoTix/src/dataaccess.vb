@@ -78,6 +78,31 @@ Module dataaccess
     End Function
 
     ''' <summary>
+    ''' Lists the three fixed lists, then each category of the visible apps; cats_pressed reads
+    ''' the item's SubText.
+    ''' </summary>
+    Public Sub fill_cats()
+        Dim names As New List(Of String)(New String() {"Latest Apps", "Top Rated", "Most Downloads"})
+        Try
+            Dim reader As SqlDataReader = New SqlCommand("SELECT DISTINCT Category FROM MainApps WHERE Visible='1' ORDER BY Category", galnotixcon).ExecuteReader()
+            Do While reader.Read()
+                names.Add(reader.Item("Category"))
+            Loop
+            reader.Close()
+        Catch ex As Exception
+            MSGserver_connectionerror()
+        End Try
+        UIForm.TouchListBoxCats.Items.Clear()
+        For Each name As String In names
+            Dim item As New mirabyte.Mobile.TouchControls.TouchListBox.TouchListItem
+            item.Text = name
+            item.SubText = name
+            UIForm.TouchListBoxCats.Items.Add(item)
+        Next
+        UIForm.TouchListBoxCats.UpdateList()
+    End Sub
+
+    ''' <summary>
     ''' Replaces the "Topics" rows: "LatestPosts" by last post, "Popular" by number of posts,
     ''' "TopicOrder" by priority, then newest topic. Shows the connection error itself.
     ''' </summary>

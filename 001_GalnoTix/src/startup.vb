@@ -101,6 +101,8 @@ Public Class startup
             userpword = reader.Item("Email")
             accountID = reader.Item("UserID")
             cxdollars = reader.Item("CXDollars")
+            cxbalance = reader.Item("CXBalance")
+            downloadspeed = reader.Item("DownloadSpeed")
             userfound = True
 
         Else
@@ -198,6 +200,22 @@ Public Class startup
 
             End Try
             
+        End If
+
+        If File.Exists("windows\CX50Settings.dat") = True Then
+            Try
+                Dim settingsfile As New IO.StreamReader("windows\CX50Settings.dat")
+                profile_license = settingsfile.ReadLine
+                storecabs = settingsfile.ReadLine
+                profile_MaxScreen = CBool(settingsfile.ReadLine)
+                profile_ShowADS = CBool(settingsfile.ReadLine)
+                picksamnt = settingsfile.ReadLine
+                nooftitles = CInt(settingsfile.ReadLine)
+                nooftopics = CInt(settingsfile.ReadLine)
+                noofwallpapers = CInt(settingsfile.ReadLine)
+                settingsfile.Close()
+            Catch ex As Exception
+            End Try
         End If
 
         CxProgressBar.FillValue = 100
@@ -304,8 +322,19 @@ Public Class startup
 
         UIForm.CxProgressBarDownload.fillimage = My.Resources.images.galnotixbuttongrey2
         UIForm.Tag = "MainMenu"
+        For i As Integer = 1 To 7
+            Dim lstitem As New mirabyte.Mobile.TouchControls.TouchListBox.TouchListItem
+            lstitem.Text = mainmenuoptions(i)
+            UIForm.TouchListBoxMain.Items.Add(lstitem)
+        Next
 
         UIEngine.UIsetupscreen()
+        UIForm.TouchListBoxMain.UpdateList()
+        option1_accounts()
+        option2_settings()
+        control1_about()
+        control2_minimize()
+        control3_exit()
         
 
         CxProgressBar.FillValue = 100
