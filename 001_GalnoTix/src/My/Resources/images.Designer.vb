@@ -91,6 +91,36 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
+        Friend Shared ReadOnly Property galnotixbuttongrey1() As System.Drawing.Bitmap
+            Get
+                Dim obj As System.Object = ResourceManager.GetObject("galnotixbuttongrey1", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized resource of type System.Drawing.Bitmap.
+        '''</summary>
+        Friend Shared ReadOnly Property galnotixbuttongrey2() As System.Drawing.Bitmap
+            Get
+                Dim obj As System.Object = ResourceManager.GetObject("galnotixbuttongrey2", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized resource of type System.Drawing.Bitmap.
+        '''</summary>
+        Friend Shared ReadOnly Property galnotixbuttonoption() As System.Drawing.Bitmap
+            Get
+                Dim obj As System.Object = ResourceManager.GetObject("galnotixbuttonoption", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized resource of type System.Drawing.Bitmap.
+        '''</summary>
         Friend Shared ReadOnly Property controlbackground() As System.Drawing.Bitmap
             Get
                 Dim obj As System.Object = ResourceManager.GetObject("controlbackground", resourceCulture)
