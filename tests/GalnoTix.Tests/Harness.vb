@@ -1,0 +1,208 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' Runs the program as its Sub Main starts it, on one UI thread, against the SQL Server stand-in
+''' on a fresh database and a loopback web server for pictures, CABs and themes. The handheld's
+''' root is a new folder, the current directory.
+''' </summary>
+Friend Module Harness
+    Public Root As String
+    Public Repo As String
+    ''' <summary>What the web server serves, by path under its root, and the paths asked for.</summary>
+    Public ReadOnly WebFiles As New Dictionary(Of String, Byte())
+    Public ReadOnly WebRequests As New List(Of String)
+    Private marshal As Control
+    Private uiThread As Thread
+    Private sqlServer As Process
+    Private web As HttpListener
+    Private connection As SqlConnection
+
+    Public ReadOnly Property Forms As GalnoTix.My.MyProject.MyForms
+        Get
+            Return GalnoTix.My.MyProject.Forms
+        End Get
+    End Property
+
+    Public ReadOnly Property UI As GalnoTix.UIForm
+        Get
+            Return Forms.UIForm
+        End Get
+    End Property
+
+    Public Sub Start()
+        If Root IsNot Nothing Then
+            StartProgram()
+            Return
+        End If
+        Repo = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(Repo, "stubs"))
+            Repo = Path.GetDirectoryName(Repo.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        Root = Path.Combine(Path.GetTempPath(), "galnotix-tests-" & Process.GetCurrentProcess().Id)
+        Directory.CreateDirectory(Path.Combine(Root, "windows"))
+        Environment.CurrentDirectory = Root
+        File.Copy(Path.Combine(Repo, "stubs", "iexplore", "bin", "Debug", "net48", "iexplore.exe"), Path.Combine(Root, "windows", "iexplore.exe"))
+
+        Dim builder As New SqlConnectionStringBuilder(GalnoTix.My.Settings.ConnectionString)
+        Dim port As String = builder.DataSource.Split(","c)(1)
+        sqlServer = Process.Start(New ProcessStartInfo("dotnet", String.Join(" ", {
+            Path.Combine(Repo, "stubs", "SqlServerStandIn", "bin", "Debug", "net10.0", "SqlServerStandIn.dll"), port,
+            Path.Combine(Root, "galnotix.db"), Path.Combine(Repo, "001_GalnoTix", "src", "Database", "schema.sql")})) With {.UseShellExecute = False})
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub(s, e) StopServers()
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(s, e) StopServers()
+        For tries As Integer = 1 To 100
+            Try
+                Using client As New TcpClient("127.0.0.1", CInt(port))
+                End Using
+                Exit For
+            Catch ex As SocketException
+                Thread.Sleep(200)
+            End Try
+        Next
+        connection = New SqlConnection(GalnoTix.My.Settings.ConnectionString)
+        connection.Open()
+
+        web = New HttpListener
+        web.Prefixes.Add(GalnoTix.My.Settings.urlhead)
+        web.Start()
+        Dim server As New Thread(AddressOf Serve) With {.IsBackground = True}
+        server.Start()
+        StartProgram()
+    End Sub
+
+    Private Sub Serve()
+        Do
+            Dim context As HttpListenerContext = web.GetContext()
+            Dim name As String = context.Request.Url.AbsolutePath.TrimStart("/"c)
+            SyncLock WebRequests
+                WebRequests.Add(name)
+            End SyncLock
+            Dim body As Byte() = Nothing
+            If WebFiles.TryGetValue(name, body) Then
+                context.Response.OutputStream.Write(body, 0, body.Length)
+            Else
+                context.Response.StatusCode = 404
+            End If
+            context.Response.Close()
+        Loop
+    End Sub
+
+    Public Sub StopServers()
+        Try
+            If sqlServer IsNot Nothing AndAlso Not sqlServer.HasExited Then sqlServer.Kill()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Starts Sub Main on a new UI thread unless it is running, and waits for the login form.
+    ''' </summary>
+    Public Sub StartProgram()
+        If uiThread IsNot Nothing AndAlso uiThread.IsAlive Then Return
+        Dim ready As New ManualResetEvent(False)
+        uiThread = New Thread(Sub()
+                                  marshal = New Control
+                                  marshal.CreateControl()
+                                  ready.Set()
+                                  GalnoTix.Program.Main()
+                              End Sub)
+        uiThread.SetApartmentState(ApartmentState.STA)
+        uiThread.IsBackground = True
+        uiThread.Start()
+        ready.WaitOne()
+        WaitFor(Function() GalnoTix.Program.fsplash IsNot Nothing AndAlso Not GalnoTix.Program.fsplash.IsDisposed AndAlso GalnoTix.Program.fsplash.Visible)
+    End Sub
+
+    ''' <summary>
+    ''' Polls the condition on the UI thread for up to ten seconds.
+    ''' </summary>
+    Public Sub WaitFor(ByVal condition As Func(Of Boolean))
+        For tries As Integer = 1 To 200
+            Dim met As Boolean = False
+            Run(Sub() met = condition())
+            If met Then Return
+            Thread.Sleep(50)
+        Next
+        Throw New TimeoutException("condition not met")
+    End Sub
+
+    ''' <summary>
+    ''' Runs action on the UI thread. Every modal box it opens is handed to answer, or closed, and
+    ''' the texts of all of them are returned, message boxes and glass dialogs alike.
+    ''' </summary>
+    Public Function Run(ByVal action As Action, Optional ByVal answer As Action(Of Form) = Nothing) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim failure As Exception = Nothing
+        marshal.Invoke(New MethodInvoker(
+            Sub()
+                Dim seen As New List(Of Form)
+                Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
+                AddHandler timer.Tick,
+                    Sub()
+                        For Each box As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                            If box.Modal AndAlso box.Visible AndAlso Not seen.Contains(box) Then
+                                seen.Add(box)
+                                texts.Add(BoxText(box))
+                                If answer IsNot Nothing Then answer(box) Else box.Close()
+                            End If
+                        Next
+                    End Sub
+                timer.Start()
+                Try
+                    action()
+                Catch ex As Exception
+                    failure = ex
+                End Try
+                timer.Dispose()
+            End Sub))
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+        Return texts
+    End Function
+
+    Private Function BoxText(ByVal box As Form) As String
+        Dim label As Control() = box.Controls.Find("text", True)
+        If label.Length > 0 Then Return label(0).Text.Replace(vbCrLf, vbCr)
+        Dim field As FieldInfo = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        If field IsNot Nothing Then Return CStr(field.GetValue(box))
+        Return box.Text
+    End Function
+
+    ''' <summary>Answers a glass dialog with its first (OK) or second button.</summary>
+    Public Function Press(ByVal button As String) As Action(Of Form)
+        Return Sub(box) CType(box.Controls.Find(button, True)(0), Button).PerformClick()
+    End Function
+
+    ''' <summary>A click on a control, as the user's tap raises it.</summary>
+    Public Sub Click(ByVal target As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>A tap on item index of a touch list scrolled to the top.</summary>
+    Public Sub Pick(ByVal list As Control, ByVal index As Integer)
+        Dim height As Integer = CInt(list.GetType().GetProperty("ItemHeight").GetValue(list, Nothing))
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, 10, index * height + height \ 2, 0)
+        list.GetType().GetMethod("UpdateList", Type.EmptyTypes).Invoke(list, Nothing)
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, New Object() {e})
+        GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, New Object() {e})
+    End Sub
+
+    ''' <summary>Runs SQL with @p0, @p1 … bound to values; returns the rows changed.</summary>
+    Public Function Sql(ByVal text As String, ByVal ParamArray values() As Object) As Integer
+        Return Command(text, values).ExecuteNonQuery()
+    End Function
+
+    Public Function Scalar(ByVal text As String, ByVal ParamArray values() As Object) As Object
+        Return Command(text, values).ExecuteScalar()
+    End Function
+
+    Private Function Command(ByVal text As String, ByVal values() As Object) As SqlCommand
+        Dim cmd As New SqlCommand(text, connection)
+        For i As Integer = 0 To values.Length - 1
+            cmd.Parameters.AddWithValue("@p" & i, values(i))
+        Next
+        Return cmd
+    End Function
+End Module
