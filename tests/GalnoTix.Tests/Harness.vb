@@ -47,7 +47,10 @@ Friend Module Harness
         File.Copy(Path.Combine(Repo, "stubs", "iexplore", "bin", "Debug", "net48", "iexplore.exe"), Path.Combine(Root, "windows", "iexplore.exe"))
 
         Dim builder As New SqlConnectionStringBuilder(GalnoTix.My.Settings.ConnectionString)
-        Dim port As String = builder.DataSource.Split(","c)(1)
+        Dim port As String = FreePort().ToString
+        builder.DataSource = "127.0.0.1," & port
+        GalnoTix.My.Settings.Item("ConnectionString") = builder.ConnectionString
+        GalnoTix.My.Settings.Item("urlhead") = "http://127.0.0.1:" & FreePort() & "/"
         sqlServer = Process.Start(New ProcessStartInfo("dotnet", String.Join(" ", {
             Path.Combine(Repo, "stubs", "SqlServerStandIn", "bin", "Debug", "net10.0", "SqlServerStandIn.dll"), port,
             Path.Combine(Root, "galnotix.db"), Path.Combine(Repo, "001_GalnoTix", "src", "Database", "schema.sql")})) With {.UseShellExecute = False})
@@ -72,6 +75,13 @@ Friend Module Harness
         server.Start()
         StartProgram()
     End Sub
+
+    Private Function FreePort() As Integer
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        FreePort = CType(listener.LocalEndpoint, IPEndPoint).Port
+        listener.Stop()
+    End Function
 
     Private Sub Serve()
         Do
