@@ -185,6 +185,29 @@ Friend Module Harness
         Return Sub(box) CType(box.Controls.Find(button, True)(0), Button).PerformClick()
     End Function
 
+    ''' <summary>
+    ''' A user in the database; e-mail is name@example.com.
+    ''' </summary>
+    Public Sub NewUser(ByVal name As String, Optional ByVal balance As Integer = 0, Optional ByVal speed As String = "pro", Optional ByVal earned As Integer = 0)
+        Sql("INSERT INTO Users (Username, Location, Email, AdminLevel, LogCount, Age, Gender, CXDollars, DownloadSpeed, CXBalance) VALUES (@p0, 'Spain', @p1, 0, 0, '30', 'Female', @p2, @p3, @p4)", name, name & "@example.com", earned, speed, balance)
+    End Sub
+
+    ''' <summary>
+    ''' Types name and e-mail into the login form, shown anew as Sub Main shows it if an earlier
+    ''' login disposed it, and taps the login picture; returns the messages shown.
+    ''' </summary>
+    Public Function LogIn(ByVal name As String, Optional ByVal email As String = Nothing) As List(Of String)
+        Return Run(Sub()
+                       If GalnoTix.Program.fsplash.IsDisposed Then
+                           GalnoTix.Program.fsplash = New GalnoTix.startup
+                           GalnoTix.Program.fsplash.Show()
+                       End If
+                       GalnoTix.Program.fsplash.TextBoxUserName.Text = name
+                       GalnoTix.Program.fsplash.TextBoxemail.Text = If(email, name & "@example.com")
+                       Click(GalnoTix.Program.fsplash.PictureBox2)
+                   End Sub)
+    End Function
+
     ''' <summary>A click on a control, as the user's tap raises it.</summary>
     Public Sub Click(ByVal target As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {EventArgs.Empty})

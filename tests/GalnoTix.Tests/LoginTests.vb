@@ -9,13 +9,7 @@ Public Class LoginTests
     <Fact>
     Public Sub LogInShowsTheMainMenuWithTheStoredBalanceAndSpeed()
         Sql("INSERT INTO Users (Username, Location, Email, AdminLevel, LogCount, Age, Gender, CXDollars, DownloadSpeed, CXBalance) VALUES ('alice', 'Spain', 'Alice@Example.com', 0, 3, '30', 'Female', 50, 'pro', 1200)")
-        Dim messages = Run(Sub()
-                               Dim login = GalnoTix.Program.fsplash
-                               login.TextBoxUserName.Text = "ALICE"
-                               login.TextBoxemail.Text = "alice@example.com"
-                               Click(login.PictureBox2)
-                           End Sub)
-        Assert.Empty(messages)
+        Assert.Empty(LogIn("ALICE", "alice@example.com"))
         Run(Sub()
                 Assert.True(UI.Visible)
                 Assert.Equal("MainMenu", UI.Tag)
