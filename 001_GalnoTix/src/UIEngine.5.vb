@@ -555,7 +555,7 @@ Partial Module UIEngine
 
                 filename = filename.Substring(0, filename.Length - 3) + "tsk"
 
-                If File.Exists("windows\" & filename) = False Then
+                If File.Exists(Path.Combine("windows", filename)) = False Then
                     Dim MyWebRequest As HttpWebRequest = Nothing
                     Dim MyWebResponse As HttpWebResponse = Nothing
                     Dim ReceiveStream As Stream = Nothing
@@ -609,8 +609,8 @@ Partial Module UIEngine
                         If Not StreamToFile Is Nothing Then StreamToFile.Close()
                         If Not ReceiveStream Is Nothing Then ReceiveStream.Close()
                         If Not MyWebResponse Is Nothing Then MyWebResponse.Close()
-                        If File.Exists("windows\" & filename) Then
-                            File.Delete("windows\" & filename)
+                        If File.Exists(Path.Combine("windows", filename)) Then
+                            File.Delete(Path.Combine("windows", filename))
                         End If
 
                         Exit Sub
@@ -618,7 +618,7 @@ Partial Module UIEngine
 
                 End If
 
-                If File.Exists("windows\" & filename) Then
+                If File.Exists(Path.Combine("windows", filename)) Then
                     Process.Start("windows\" & filename, Nothing)
                 End If
             End If

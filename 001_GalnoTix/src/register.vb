@@ -226,7 +226,7 @@ Public Class register
 
         ' The file is written only when it is absent, so it keeps the first name and e-mail
         ' registered on this device. Later registrations do not overwrite it.
-        If File.Exists("windows\cbregsys35.dat") Then
+        If File.Exists(Path.Combine("windows", "cbregsys35.dat")) Then
             'no point to write it     
         Else
 

@@ -6,16 +6,16 @@ Public Class startup
 
 
         '****************************THIS PART DELETES SAVED PRO INFO ONLY ON PRODUCTION VERSION
-        If File.Exists("windows\cbprofsys35.dat") = True Then
+        If File.Exists(Path.Combine("windows", "cbprofsys35.dat")) = True Then
             Try
-                File.Delete("windows\cbprofsys35.dat")
+                File.Delete(Path.Combine("windows", "cbprofsys35.dat"))
             Catch ex As Exception
             End Try
         End If
 
         '****************************************************************************
 
-        If File.Exists("windows\cbloginsys35.dat") = True Then ' open user details and load to login
+        If File.Exists(Path.Combine("windows", "cbloginsys35.dat")) = True Then ' open user details and load to login
             Dim line As String
 
             Dim myFile As New IO.StreamReader("windows\cbloginsys35.dat")
@@ -37,7 +37,7 @@ Public Class startup
 
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         'Check to see whether the user has already registered
-        If File.Exists("windows\cbregsys35.dat") = True Then
+        If File.Exists(Path.Combine("windows", "cbregsys35.dat")) = True Then
             Dim line As String
             Dim myFile As New IO.StreamReader("windows\cbregsys35.dat")
             line = myFile.ReadLine
@@ -158,7 +158,7 @@ Public Class startup
 
         'Check for file location and details
 
-        If File.Exists("windows\cbprofsys4.dat") = True Then
+        If File.Exists(Path.Combine("windows", "cbprofsys4.dat")) = True Then
 
             Try
                 Dim myFile As New IO.StreamReader("windows\cbprofsys4.dat")
@@ -202,7 +202,7 @@ Public Class startup
             
         End If
 
-        If File.Exists("windows\CX50Settings.dat") = True Then
+        If File.Exists(Path.Combine("windows", "CX50Settings.dat")) = True Then
             Try
                 Dim settingsfile As New IO.StreamReader("windows\CX50Settings.dat")
                 profile_license = settingsfile.ReadLine
@@ -372,9 +372,9 @@ Public Class startup
             End Try
 
         Else
-            If File.Exists("windows\cbloginsys35.dat") = True Then
+            If File.Exists(Path.Combine("windows", "cbloginsys35.dat")) = True Then
                 Try
-                    File.Delete("windows\cbloginsys35.dat")
+                    File.Delete(Path.Combine("windows", "cbloginsys35.dat"))
                 Catch ex As Exception
 
                 End Try

@@ -197,16 +197,25 @@ Friend Module Harness
     ''' login disposed it, and taps the login picture; returns the messages shown.
     ''' </summary>
     Public Function LogIn(ByVal name As String, Optional ByVal email As String = Nothing) As List(Of String)
+        ShowLogin()
         Return Run(Sub()
-                       If GalnoTix.Program.fsplash.IsDisposed Then
-                           GalnoTix.Program.fsplash = New GalnoTix.startup
-                           GalnoTix.Program.fsplash.Show()
-                       End If
                        GalnoTix.Program.fsplash.TextBoxUserName.Text = name
                        GalnoTix.Program.fsplash.TextBoxemail.Text = If(email, name & "@example.com")
                        Click(GalnoTix.Program.fsplash.PictureBox2)
                    End Sub)
     End Function
+
+    ''' <summary>
+    ''' Shows the login form anew, as Sub Main shows it, if an earlier login disposed it.
+    ''' </summary>
+    Public Sub ShowLogin()
+        Run(Sub()
+                If GalnoTix.Program.fsplash.IsDisposed Then
+                    GalnoTix.Program.fsplash = New GalnoTix.startup
+                    GalnoTix.Program.fsplash.Show()
+                End If
+            End Sub)
+    End Sub
 
     ''' <summary>A click on a control, as the user's tap raises it.</summary>
     Public Sub Click(ByVal target As Control)
