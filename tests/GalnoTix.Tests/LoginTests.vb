@@ -40,13 +40,8 @@ Public Class LoginTests
         Run(Sub()
                 GalnoTix.Program.fsplash.TextBoxUserName.Text = "dave"
                 GalnoTix.Program.fsplash.TextBoxemail.Text = "dave@example.com"
-                Application.DoEvents()
                 Click(GalnoTix.Program.fsplash.CheckBoxremember)
-                Console.WriteLine("DBGa " & File.Exists("windows\cbloginsys35.dat") & GalnoTix.Program.fsplash.CheckBoxremember.Checked)
-                Application.DoEvents()
-                Console.WriteLine("DBGb " & File.Exists("windows\cbloginsys35.dat") & GalnoTix.Program.fsplash.CheckBoxremember.Checked & GalnoTix.Program.fsplash.TextBoxUserName.Text)
             End Sub)
-        Run(Sub() Console.WriteLine("DBGc " & File.Exists("windows\cbloginsys35.dat") & GalnoTix.Program.fsplash.CheckBoxremember.Checked & GalnoTix.Program.fsplash.TextBoxUserName.Text))
         Assert.Equal({"dave", "dave@example.com"}, File.ReadAllLines(remembered))
         Run(Sub()
                 Dim restarted As New GalnoTix.startup
