@@ -67,14 +67,7 @@ Module dataaccess
         Dim adapter As New SqlDataAdapter(sql, galnotixcon)
         adapter.SelectCommand.Parameters.AddWithValue("@Category", name)
         adapter.SelectCommand.Parameters.AddWithValue("@License", profile_license)
-        Try
-            If table_apps.Tables.Contains(name) Then table_apps.Tables(name).Clear()
-            adapter.Fill(table_apps, name)
-        Catch ex As Exception
-            MSGserver_connectionerror()
-            Return False
-        End Try
-        Return True
+        Return filltable(adapter, table_apps, name, True)
     End Function
 
     ''' <summary>
@@ -113,29 +106,14 @@ Module dataaccess
             Case "Popular" : sql &= "NoofPosts DESC"
             Case Else : sql &= "Prioty DESC, TopicID DESC"
         End Select
-        Try
-            If table_topics.Tables.Contains("Topics") Then table_topics.Tables("Topics").Clear()
-            Dim adapter As New SqlDataAdapter(sql, galnotixcon)
-            adapter.Fill(table_topics, "Topics")
-        Catch ex As Exception
-            MSGserver_connectionerror()
-            Return False
-        End Try
-        Return True
+        Return filltable(New SqlDataAdapter(sql, galnotixcon), table_topics, "Topics", True)
     End Function
 
     ''' <summary>
-    ''' Creates and fills "wallpapers", newest first; the caller shows any error.
+    ''' Fills "wallpapers", newest first; the caller shows any error.
     ''' </summary>
     Public Function fill_wallpapers() As Boolean
-        Try
-            wallpaper_table.Tables.Clear()
-            Dim adapter As New SqlDataAdapter("SELECT * FROM Wallpapers ORDER BY PaperID DESC", galnotixcon)
-            adapter.Fill(wallpaper_table, "wallpapers")
-        Catch ex As Exception
-            Return False
-        End Try
-        Return True
+        Return filltable(New SqlDataAdapter("SELECT * FROM Wallpapers ORDER BY PaperID DESC", galnotixcon), wallpaper_table, "wallpapers", False)
     End Function
 
     ''' <summary>
@@ -146,10 +124,19 @@ Module dataaccess
         Dim adapter As New SqlDataAdapter("SELECT * FROM AppComments WHERE Appname=@Appname AND Author=@Author ORDER BY Subdate", galnotixcon)
         adapter.SelectCommand.Parameters.AddWithValue("@Appname", title)
         adapter.SelectCommand.Parameters.AddWithValue("@Author", author)
+        Return filltable(adapter, table_appcomments, "AppComments", False)
+    End Function
+
+    ''' <summary>
+    ''' Replaces the rows of data's table name with what adapter reads; on failure shows the
+    ''' connection error if showerror, and returns False.
+    ''' </summary>
+    Private Function filltable(ByVal adapter As SqlDataAdapter, ByVal data As DataSet, ByVal name As String, ByVal showerror As Boolean) As Boolean
         Try
-            If table_appcomments.Tables.Contains("AppComments") Then table_appcomments.Tables("AppComments").Clear()
-            adapter.Fill(table_appcomments, "AppComments")
+            If data.Tables.Contains(name) Then data.Tables(name).Clear()
+            adapter.Fill(data, name)
         Catch ex As Exception
+            If showerror Then MSGserver_connectionerror()
             Return False
         End Try
         Return True
