@@ -133,12 +133,12 @@ Public Class ThemesForumTests
         Assert.Equal(body, File.ReadAllBytes(Path.Combine(Root, "windows", tag & ".tsk")))
         Assert.Equal(5, CInt(Scalar("SELECT Downloads FROM Wallpapers WHERE Description=@p0", "I" & tag)))
         AddTheme("M" & tag, downloads:=4, tsk:="themes/missing" & tag & ".tsk")
-        Assert.Equal({"Error connecting to server, server or your internet connection may be down"}, Run(Sub()
-                                                                                                                 Click(UI.CxButtonControl1)
-                                                                                                                 Click(UI.CxButtonOption1)
-                                                                                                                 Pick(UI.TouchListBoxMain, Texts().IndexOf("M" & tag))
-                                                                                                                 Click(UI.CxButtonControl2)
-                                                                                                             End Sub))
+        Run(Sub()
+                Click(UI.CxButtonControl1)
+                Click(UI.CxButtonOption1)
+                Pick(UI.TouchListBoxMain, Texts().IndexOf("M" & tag))
+            End Sub)
+        Assert.Equal({"Error connecting to server, server or your internet connection may be down"}, Run(Sub() Click(UI.CxButtonControl2)))
         Assert.Equal(4, CInt(Scalar("SELECT Downloads FROM Wallpapers WHERE Description=@p0", "M" & tag)))
     End Sub
 
