@@ -124,12 +124,8 @@ Public Class ThemesForumTests
         AddTheme("I" & tag, downloads:=4, tsk:="themes/" & tag & ".tsk")
         Open(1)
         Run(Sub() Pick(UI.TouchListBoxMain, Texts().IndexOf("I" & tag)))
-        ' The hand-off of the .tsk to the shell fails under Mono (Win32Exception); Mono's File.Exists
-        ' ignores MONO_IOMAP, so "windows\<name>.tsk" is not found and the hand-off is not tried.
-        Dim shown As New List(Of String)
-        Dim failure As Exception = Record.Exception(Sub() shown = Run(Sub() Click(UI.CxButtonControl2)))
-        If failure IsNot Nothing Then Assert.IsType(Of Win32Exception)(failure.InnerException)
-        Assert.Empty(shown)
+        Dim failure As Exception = Assert.ThrowsAny(Of Exception)(Sub() Run(Sub() Click(UI.CxButtonControl2)))
+        Assert.IsType(Of Win32Exception)(failure.GetBaseException())
         Assert.Equal(body, File.ReadAllBytes(Path.Combine(Root, "windows", tag & ".tsk")))
         Assert.Equal(5, CInt(Scalar("SELECT Downloads FROM Wallpapers WHERE Description=@p0", "I" & tag)))
         AddTheme("M" & tag, downloads:=4, tsk:="themes/missing" & tag & ".tsk")
@@ -140,6 +136,7 @@ Public Class ThemesForumTests
             End Sub)
         Assert.Equal({"Error connecting to server, server or your internet connection may be down"}, Run(Sub() Click(UI.CxButtonControl2)))
         Assert.Equal(4, CInt(Scalar("SELECT Downloads FROM Wallpapers WHERE Description=@p0", "M" & tag)))
+        Assert.False(File.Exists(Path.Combine(Root, "windows", "missing" & tag & ".tsk")))
     End Sub
 
     <Fact>
