@@ -322,6 +322,7 @@ Public Class startup
 
         UIForm.CxProgressBarDownload.fillimage = My.Resources.images.galnotixbuttongrey2
         UIForm.Tag = "MainMenu"
+        UIForm.TouchListBoxMain.Items.Clear()
         For i As Integer = 1 To 7
             Dim lstitem As New mirabyte.Mobile.TouchControls.TouchListBox.TouchListItem
             lstitem.Text = mainmenuoptions(i)
