@@ -18,7 +18,7 @@ Public Class BrowseTests
     ''' filter, the page length and the ads on the Settings screen, and taps Browse Software. Ads are
     ''' off unless asked for: the ads are read once at start, and with none the ad timer fails.
     ''' </summary>
-    Private Sub OpenCats(Optional ByVal license As String = "FREE / DEMO", Optional ByVal titles As String = "10", Optional ByVal ads As String = "OFF")
+    Private Sub OpenCats(Optional ByVal license As String = "FREE / DEMO", Optional ByVal titles As String = "10", Optional ByVal ads As String = "OFF", Optional ByVal picks As String = "Top 10")
         Dim shown As Boolean
         Run(Sub()
                 shown = UI.Visible
@@ -43,6 +43,7 @@ Public Class BrowseTests
         Setting(0, license)
         Setting(5, titles)
         Setting(3, ads)
+        Setting(4, picks)
         Run(Sub()
                 Assert.Equal("MainMenu", UI.Tag)
                 Pick(UI.TouchListBoxMain, 0)
@@ -67,6 +68,19 @@ Public Class BrowseTests
     Private Sub TapCat(ByVal name As String)
         Run(Sub() Pick(UI.TouchListBoxCats, UI.TouchListBoxCats.Items.FindIndex(Function(item) item.Text = name)))
     End Sub
+
+    ''' <summary>Taps Search on the category screen and answers the search box with text; returns the messages.</summary>
+    Private Function Search(ByVal text As String) As List(Of String)
+        Return Run(Sub() Click(UI.CxButtonControl2),
+                   Sub(box)
+                       If TypeOf box Is GalnoTix.searchcab Then
+                           CType(box, GalnoTix.searchcab).TextBox1.Text = text
+                           CType(box, GalnoTix.searchcab).ButtonOK.PerformClick()
+                       Else
+                           box.Close()
+                       End If
+                   End Sub)
+    End Function
 
     Private Shared Function Png(ByVal width As Integer, ByVal height As Integer) As Byte()
         Using picture As New Bitmap(width, height), stream As New MemoryStream
@@ -143,5 +157,77 @@ Public Class BrowseTests
                 Click(UI.CxButtonOption1)
                 Assert.Equal("P12 1.0", list.Items(0).Text)
             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TopListsShowTheNewestBestRatedAndMostDownloadedVisibleApps()
+        App("Top New", "Browse Top", downloads:=1000000001, rating:=3, ratingamnt:=12, actual:=4, subdate:="2150-02-01")
+        App("Top Old", "Browse Top", downloads:=1000000003, rating:=9, ratingamnt:=45, actual:=5, subdate:="2150-01-01")
+        App("Top Two Votes", "Browse Top", downloads:=1000000002, rating:=2, ratingamnt:=10, actual:=5, subdate:="2150-01-15")
+        App("Top Hidden", "Browse Top", downloads:=1000000009, rating:=9, ratingamnt:=45, actual:=5, subdate:="2150-03-01", visible:=0)
+        Dim mine As Func(Of String()) = Function() Texts(UI.TouchListBoxMain).Where(Function(t) t.StartsWith("Top ")).ToArray()
+        OpenCats(titles:="30", picks:="Top 50")
+        TapCat("Latest Apps")
+        Run(Sub()
+                Assert.Equal("TopTitles", UI.Tag)
+                Assert.Equal({"Top New 1.0", "Top Two Votes 1.0", "Top Old 1.0"}, mine())
+                Assert.Equal("Home", UI.CxButtonControl4.Text)
+                Click(UI.CxButtonControl1)
+            End Sub)
+        TapCat("Top Rated")
+        Run(Sub()
+                Assert.Equal({"Top Old 1.0", "Top New 1.0"}, mine())
+                Assert.Equal("GalnoTix.resources.fivestars", UI.TouchListBoxMain.Items.Find(Function(item) item.Text = "Top Old 1.0").CategoryIcon)
+                Click(UI.CxButtonControl1)
+            End Sub)
+        TapCat("Most Downloads")
+        Run(Sub()
+                Assert.Equal({"Top Old 1.0", "Top Two Votes 1.0", "Top New 1.0"}, Texts(UI.TouchListBoxMain).Take(3))
+                Assert.Equal("1000000003 Downloads", UI.TouchListBoxMain.Items(0).SubText)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TopListsKeepToTheLicenceFilterAndTheTopLimit()
+        For i As Integer = 1 To 11
+            App("Pick" & i.ToString("00"), "Browse Picks", subdate:="2200-01-" & i.ToString("00"))
+        Next
+        App("Pick Demo", "Browse Picks", license:="DEMO", subdate:="2200-02-01")
+        OpenCats("FREE", titles:="15", picks:="Top 10")
+        TapCat("Latest Apps")
+        Run(Sub()
+                Assert.Equal({"Pick11 1.0", "Pick10 1.0"}, Texts(UI.TouchListBoxMain).Take(2))
+                Assert.Equal(10, UI.TouchListBoxMain.Items.Count)
+                Click(UI.CxButtonControl3)
+                Assert.Equal("Pick11 1.0", UI.TouchListBoxMain.Items(0).Text)
+            End Sub)
+        OpenCats("DEMO")
+        TapCat("Latest Apps")
+        Run(Sub()
+                Assert.Equal("Pick Demo 1.0", UI.TouchListBoxMain.Items(0).Text)
+                Assert.DoesNotContain("Pick11 1.0", Texts(UI.TouchListBoxMain))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SearchFindsVisibleAppsByTitleOrDescriptionUnderTheLicenceFilter()
+        App("Zebrafind Free", "Browse Search")
+        App("Search Demo", "Browse Search", license:="DEMO", description:="a zebrafind tool")
+        App("Zebrafind Hidden", "Browse Search", visible:=0)
+        OpenCats()
+        Search("zebrafind")
+        Run(Sub()
+                Assert.Equal("TopTitles", UI.Tag)
+                Assert.Equal({"Search Demo 1.0", "Zebrafind Free 1.0"}, Texts(UI.TouchListBoxMain).OrderBy(Function(t) t))
+            End Sub)
+        OpenCats("FREE")
+        Search("zebrafind")
+        Run(Sub() Assert.Equal({"Zebrafind Free 1.0"}, Texts(UI.TouchListBoxMain)))
+        OpenCats("DEMO")
+        Search("zebrafind")
+        Run(Sub() Assert.Equal({"Search Demo 1.0"}, Texts(UI.TouchListBoxMain)))
+        OpenCats()
+        Assert.Contains("No results for: nosuchapp", Search("nosuchapp"))
+        Run(Sub() Assert.Equal("Cats", UI.Tag))
     End Sub
 End Class
