@@ -69,6 +69,16 @@ Public Class BrowseTests
         Run(Sub() Pick(UI.TouchListBoxCats, UI.TouchListBoxCats.Items.FindIndex(Function(item) item.Text = name)))
     End Sub
 
+    ''' <summary>Opens the category and taps its first app.</summary>
+    Private Sub OpenApp(ByVal category As String)
+        OpenCats()
+        TapCat(category)
+        Run(Sub()
+                Pick(UI.TouchListBoxMain, 0)
+                Assert.Equal("TitleDisplay", UI.Tag)
+            End Sub)
+    End Sub
+
     ''' <summary>Taps Search on the category screen and answers the search box with text; returns the messages.</summary>
     Private Function Search(ByVal text As String) As List(Of String)
         Return Run(Sub() Click(UI.CxButtonControl2),
@@ -82,6 +92,16 @@ Public Class BrowseTests
                    End Sub)
     End Function
 
+    ''' <summary>Waits for the browser stand-in to log url.</summary>
+    Private Shared Sub Browsed(ByVal url As String)
+        Dim log As String = Path.Combine(Root, "windows", "iexplore.log")
+        For tries As Integer = 1 To 100
+            If File.Exists(log) AndAlso File.ReadAllLines(log).Contains(url) Then Return
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.Fail("iexplore.exe was not asked for " & url)
+    End Sub
+
     Private Shared Function Png(ByVal width As Integer, ByVal height As Integer) As Byte()
         Using picture As New Bitmap(width, height), stream As New MemoryStream
             picture.Save(stream, ImageFormat.Png)
@@ -94,10 +114,11 @@ Public Class BrowseTests
                            Optional ByVal downloads As Integer = 0, Optional ByVal rating As Integer = 0, Optional ByVal ratingamnt As Integer = 0,
                            Optional ByVal actual As Double = 0, Optional ByVal subdate As String = "2020-01-01", Optional ByVal description As String = "",
                            Optional ByVal visible As Integer = 1)
-        WebFiles("pic/" & title & ".png") = Png(3, 2)
+        Dim name As String = title.Replace(" ", "-")
+        WebFiles("pic/" & name & ".png") = Png(3, 2)
         Sql("INSERT INTO MainApps (Title, Version, Description, Author, Pic, Cablink, Cabsize, Platform, License, Visible, Downloads, Rating, Ratingamnt, Actualrating, subdate, Category) " &
             "VALUES (@p0, '1.0', @p1, 'Ann Author', @p2, @p3, '120 KB', 'WM6', @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11)",
-            title, description, "pic/" & title & ".png", "cabs/" & title & ".cab", license, visible, downloads, rating, ratingamnt, actual, subdate, category)
+            title, description, "pic/" & name & ".png", "cabs/" & name & ".cab", license, visible, downloads, rating, ratingamnt, actual, subdate, category)
     End Sub
 
     Private Shared Function Texts(ByVal list As TouchList) As String()
@@ -229,5 +250,169 @@ Public Class BrowseTests
         OpenCats()
         Assert.Contains("No results for: nosuchapp", Search("nosuchapp"))
         Run(Sub() Assert.Equal("Cats", UI.Tag))
+    End Sub
+
+    <Fact>
+    Public Sub TappingAnAppShowsItsDetailsAndZoomsTheScreenshot()
+        App("Detail App", "Browse Detail", rating:=4, ratingamnt:=15, actual:=3.75)
+        WebFiles("pic/Detail-App.png") = Png(5, 4)
+        Sql("INSERT INTO AppComments (Appname, Comment, Name, City, Author) VALUES ('Detail App', 'Fine', 'Bob', 'Oslo', 'Ann Author')")
+        OpenApp("Browse Detail")
+        Run(Sub()
+                Assert.Equal({"3.7/5", "4 ratings cast", "Detail App 1.0", "Ann Author", "FREE", "120 KB", "WM6"},
+                             {UI.LabelRating.Text, UI.Labelratingamnt.Text, UI.LabelTitle.Text, UI.LinkLabelauthor.Text, UI.LabelLicense.Text, UI.Labelp5_2.Text, UI.LabelPlatform.Text})
+                Assert.Equal({"App Description", "Rate It", "Comments (1)", "Look Up App on internet", "Report App"}, Texts(UI.TouchListBoxTitle))
+                Assert.Equal({"Install", "Close", "Home"}, {UI.CxButtonOption1.Text, UI.CxButtonControl1.Text, UI.CxButtonControl2.Text})
+                Assert.Equal(New Size(5, 4), UI.PictureBoxScr.Image.Size)
+                Dim shown As Rectangle = UI.PictureBoxScr.Bounds
+                Click(UI.PictureBoxScr)
+                Assert.Equal("Minimize", UI.CxButtonControl1.Text)
+                Assert.Equal(New Rectangle(0, 0, UI.Width, UI.Height - UI.CxButtonControl1.Height), UI.PictureBoxScr.Bounds)
+                Click(UI.CxButtonControl1)
+                Assert.Equal("Close", UI.CxButtonControl1.Text)
+                Assert.Equal(shown, UI.PictureBoxScr.Bounds)
+                Click(UI.CxButtonControl1)
+                Assert.Equal("Titles", UI.Tag)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AppDescriptionShowsInTheViewer()
+        App("Described App", "Browse Described", description:="Does useful things.")
+        OpenApp("Browse Described")
+        Run(Sub()
+                Pick(UI.TouchListBoxTitle, 0)
+                Assert.True(Forms.ViewPosts.Visible)
+                Assert.Equal("Does useful things.", Forms.ViewPosts.TextBox1.Text)
+                Click(Forms.ViewPosts.CxButtonControl1)
+                Assert.False(Forms.ViewPosts.Visible)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RatingAnAppAddsTheVoteOnceOnly()
+        App("Rated App", "Browse Rated", rating:=3, ratingamnt:=10, actual:=3.3)
+        OpenApp("Browse Rated")
+        Assert.Equal({"You have sucessfully posted your rating"}, Run(Sub()
+                                                                         Pick(UI.TouchListBoxTitle, 1)
+                                                                         Assert.True(UI.PanelRateApp.Visible)
+                                                                         Click(UI.Button4)
+                                                                         Assert.False(UI.PanelRateApp.Visible)
+                                                                     End Sub))
+        Assert.Equal({4.0, 14.0, 3.5}, {"Rating", "Ratingamnt", "Actualrating"}.Select(Function(column) CDbl(Scalar("SELECT " & column & " FROM MainApps WHERE Title='Rated App'"))))
+        Assert.Equal({"You have already rated this App"}, Run(Sub()
+                                                                 Pick(UI.TouchListBoxTitle, 1)
+                                                                 Assert.False(UI.PanelRateApp.Visible)
+                                                             End Sub))
+    End Sub
+
+    <Fact>
+    Public Sub AppCommentsAreListedAndOneCanBeAdded()
+        App("Talked App", "Browse Talked")
+        Sql("INSERT INTO AppComments (Appname, Comment, Subdate, Name, City, Author) VALUES ('Talked App', 'Works well', '2024-05-06 07:08:09', 'Bob', 'Oslo', 'Ann Author')")
+        OpenApp("Browse Talked")
+        Dim view As GalnoTix.ViewPosts = Nothing, input As GalnoTix.InputPosts = Nothing
+        Run(Sub()
+                view = Forms.ViewPosts
+                input = Forms.InputPosts
+                Pick(UI.TouchListBoxTitle, 2)
+                Assert.True(view.Visible)
+                Assert.Contains("Bob, Oslo" & vbCrLf & "Works well", view.TextBox1.Text)
+                Assert.Equal("Add Comment", view.CxButtonControl2.Text)
+                Click(view.CxButtonControl2)
+                Assert.True(input.Visible)
+                input.TextBoxInput.Text = "Meh"
+            End Sub)
+        Assert.Equal({"Submit a comment > 4 chrs"}, Run(Sub() Click(input.CxButtonControl3)))
+        Assert.Equal({"Your comment has been submitted"}, Run(Sub()
+                                                                 input.TextBoxInput.Text = "Good"
+                                                                 Click(input.CxButtonControl3)
+                                                                 Assert.False(view.Visible Or input.Visible)
+                                                             End Sub))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM AppComments WHERE Appname='Talked App' AND Comment='Good' AND Name=@p0 AND City='Spain' AND Author='Ann Author'", User)))
+    End Sub
+
+    <Fact>
+    Public Sub LookUpOpensTheAppSearchInTheBrowser()
+        App("Look Up App", "Browse Look")
+        OpenApp("Browse Look")
+        Run(Sub() Pick(UI.TouchListBoxTitle, 3))
+        Browsed("http://www.google.com/m?q=windows+mobile+Look%20Up%20App")
+    End Sub
+
+    <Fact>
+    Public Sub ReportAppSendsTheTickedProblemsWithAnExplanation()
+        App("Broken App", "Browse Broken")
+        OpenApp("Browse Broken")
+        Dim report As GalnoTix.ReportApp = Nothing
+        Assert.Equal({"You have not selected anything"}, Run(Sub()
+                                                                report = Forms.ReportApp
+                                                                Pick(UI.TouchListBoxTitle, 4)
+                                                                Assert.True(report.Visible)
+                                                                report.TextBoxExplain.Text = ""
+                                                                report.MenuItem2.PerformClick()
+                                                            End Sub))
+        Assert.Equal({"Post an explanation > 10 chrs"}, Run(Sub()
+                                                               report.CheckBox1.Checked = True
+                                                               report.CheckBox3.Checked = True
+                                                               report.TextBoxExplain.Text = "too short"
+                                                               report.MenuItem2.PerformClick()
+                                                           End Sub))
+        Assert.Equal({"Your report has been submitted, thankyou"}, Run(Sub()
+                                                                          report.TextBoxExplain.Text = "stops at fifty percent"
+                                                                          report.MenuItem2.PerformClick()
+                                                                          Assert.False(report.Visible)
+                                                                      End Sub))
+        Assert.Equal("Download not working, App malicious - stops at fifty percent", Scalar("SELECT Comment FROM Brokenlink WHERE Title='Broken App' AND Author='Ann Author'"))
+    End Sub
+
+    <Fact>
+    Public Sub InstallSavesTheServedCabInTheCabsFolderAndHandsItOn()
+        App("Cab App", "Browse Cab")
+        Dim cab As Byte() = Enumerable.Range(0, 6000).Select(Function(i) CByte(i Mod 251)).ToArray()
+        WebFiles("cabs/Cab-App.cab") = cab
+        Dim folder As String = Path.Combine(Root, "browse cabs")
+        Directory.CreateDirectory(folder)
+        OpenCats()
+        Run(Sub()
+                Click(UI.CxButtonControl1)
+                Click(UI.CxButtonOption2)
+            End Sub)
+        Run(Sub() Pick(UI.TouchListBoxMain, 1), Sub(box)
+                                                    CType(box, GalnoTix.OpenFileDialogCX.OpenFileDialogCX).TextBoxFolder.Text = folder
+                                                    CType(box, GalnoTix.OpenFileDialogCX.OpenFileDialogCX).ButtonOK.PerformClick()
+                                                End Sub)
+        Run(Sub()
+                Assert.Equal(folder, UI.TouchListBoxMain.Items(1).SubText)
+                Click(UI.CxButtonControl1)
+            End Sub)
+        OpenApp("Browse Cab")
+        Dim failure As Exception = Assert.ThrowsAny(Of Exception)(Sub() Run(Sub() Click(UI.CxButtonOption1)))
+        Assert.IsType(Of ComponentModel.Win32Exception)(failure.GetBaseException())
+        Assert.Equal(cab, File.ReadAllBytes(Path.Combine(folder, "Cab App.CAB")))
+    End Sub
+
+    <Fact>
+    Public Sub AdsShowAnAdsRowOnTheListScreensAndATapOpensItsLink()
+        WebFiles("ads/browse.png") = Png(6, 1)
+        Sql("INSERT INTO Ads (AdPicHead, AdLink, Clickable) VALUES ('ads/browse.png', 'http://ads.example/browse', 1)")
+        App("Advertised App", "Browse Ads")
+        ' The ads are read when the program starts: exit from the main menu and start it again.
+        OpenCats()
+        Run(Sub()
+                Click(UI.CxButtonControl1)
+                Click(UI.CxButtonControl3)
+            End Sub)
+        CType(GetType(BrowseTests).Assembly.GetType("GalnoTix.Tests.Harness").GetField("uiThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Threading.Thread).Join(10000)
+        Harness.Start()
+        OpenCats(ads:="ON")
+        TapCat("Browse Ads")
+        WaitFor(Function() UI.adlink = "http://ads.example/browse")
+        Run(Sub()
+                Assert.Equal(New Size(6, 1), UI.PictureBoxAds.Image.Size)
+                Assert.True(UI.PictureBoxAds.Height > 0)
+                Click(UI.PictureBoxAds)
+            End Sub)
+        Browsed("http://ads.example/browse")
     End Sub
 End Class
