@@ -64,9 +64,21 @@ Public Class BrowseTests
             End Sub)
     End Sub
 
-    ''' <summary>Taps the entry with this text in the category list.</summary>
+    ''' <summary>Scrolls the category list down to the entry with this text, as far as it goes, and taps it.</summary>
     Private Sub TapCat(ByVal name As String)
-        Run(Sub() Pick(UI.TouchListBoxCats, UI.TouchListBoxCats.Items.FindIndex(Function(item) item.Text = name)))
+        Run(Sub()
+                Dim list As TouchList = UI.TouchListBoxCats
+                Dim index As Integer = list.Items.FindIndex(Function(item) item.Text = name)
+                Assert.True(index >= 0, name)
+                Dim height As Integer = list.ItemHeight
+                Dim scrolled As Integer = Math.Min(index * height, Math.Max(0, list.Items.Count * height - list.ClientSize.Height))
+                list.UpdateList()
+                Dim hand As Reflection.MethodInfo() = {"OnMouseWheel", "OnMouseDown", "OnMouseUp"}.Select(Function(m) GetType(Control).GetMethod(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)).ToArray()
+                If index > 0 Then hand(0).Invoke(list, {New MouseEventArgs(MouseButtons.None, 0, 0, 0, -120 * index)})
+                Dim tap As New MouseEventArgs(MouseButtons.Left, 1, 10, index * height - scrolled + height \ 2, 0)
+                hand(1).Invoke(list, {tap})
+                hand(2).Invoke(list, {tap})
+            End Sub)
     End Sub
 
     ''' <summary>Opens the category and taps its first app.</summary>
@@ -109,7 +121,7 @@ Public Class BrowseTests
         End Using
     End Function
 
-    ''' <summary>A visible app; its icon and screenshot are served at pic/title.png.</summary>
+    ''' <summary>A visible app by Ann Author; its icon and screenshot are served at pic/NAME.png, its CAB at cabs/NAME.cab (NAME = title, spaces as -).</summary>
     Private Shared Sub App(ByVal title As String, ByVal category As String, Optional ByVal license As String = "FREE",
                            Optional ByVal downloads As Integer = 0, Optional ByVal rating As Integer = 0, Optional ByVal ratingamnt As Integer = 0,
                            Optional ByVal actual As Double = 0, Optional ByVal subdate As String = "2020-01-01", Optional ByVal description As String = "",
