@@ -415,7 +415,7 @@ Public Class BrowseTests
                 Click(UI.CxButtonControl1)
                 Click(UI.CxButtonControl3)
             End Sub)
-        CType(GetType(BrowseTests).Assembly.GetType("GalnoTix.Tests.Harness").GetField("uiThread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Threading.Thread).Join(10000)
+        WaitForExit()
         Harness.Start()
         OpenCats(ads:="ON")
         TapCat("Browse Ads")

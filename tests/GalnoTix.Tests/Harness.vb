@@ -127,6 +127,13 @@ Friend Module Harness
     End Sub
 
     ''' <summary>
+    ''' Waits up to ten seconds for the program's message loop to end, as Application.Exit ends it.
+    ''' </summary>
+    Public Sub WaitForExit()
+        uiThread.Join(10000)
+    End Sub
+
+    ''' <summary>
     ''' Polls the condition on the UI thread for up to ten seconds.
     ''' </summary>
     Public Sub WaitFor(ByVal condition As Func(Of Boolean))
