@@ -86,7 +86,7 @@ Friend Module Harness
     Private Sub Serve()
         Do
             Dim context As HttpListenerContext = web.GetContext()
-            Dim name As String = context.Request.Url.AbsolutePath.TrimStart("/"c)
+            Dim name As String = Uri.UnescapeDataString(context.Request.Url.AbsolutePath.TrimStart("/"c))
             SyncLock WebRequests
                 WebRequests.Add(name)
             End SyncLock
