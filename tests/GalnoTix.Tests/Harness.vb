@@ -16,6 +16,9 @@ Friend Module Harness
     Public ReadOnly WebRequests As New List(Of String)
     Private marshal As Control
     Private uiThread As Thread
+    Private ReadOnly mainEnded As New ManualResetEvent(False)
+    Private ReadOnly mainAgain As New AutoResetEvent(False)
+    Private mainCulture As Globalization.CultureInfo
     Private sqlServer As Process
     Private web As HttpListener
     Private connection As SqlConnection
@@ -108,30 +111,47 @@ Friend Module Harness
     End Sub
 
     ''' <summary>
-    ''' Starts Sub Main on a new UI thread unless it is running, and waits for the login form.
+    ''' Starts Sub Main on the UI thread unless it is running, and waits for the login form; a
+    ''' culture given is the UI thread's while this run lasts. One UI thread serves every run:
+    ''' Mono's Application.Exit posts its quit to the thread that first used Windows Forms.
     ''' </summary>
-    Public Sub StartProgram()
-        If uiThread IsNot Nothing AndAlso uiThread.IsAlive Then Return
-        Dim ready As New ManualResetEvent(False)
-        uiThread = New Thread(Sub()
-                                  marshal = New Control
-                                  marshal.CreateControl()
-                                  ready.Set()
-                                  GalnoTix.Program.Main()
-                              End Sub)
-        uiThread.SetApartmentState(ApartmentState.STA)
-        uiThread.IsBackground = True
-        uiThread.Start()
-        ready.WaitOne()
+    Public Sub StartProgram(Optional ByVal culture As Globalization.CultureInfo = Nothing)
+        If uiThread IsNot Nothing AndAlso Not mainEnded.WaitOne(0) Then Return
+        ' A handheld restart drops the connection; Reboot leaves it open in this process.
+        GalnoTix.dataaccess.galnotixcon.Close()
+        mainCulture = culture
+        mainEnded.Reset()
+        If uiThread Is Nothing Then
+            Dim ready As New ManualResetEvent(False)
+            uiThread = New Thread(Sub()
+                                      Dim original As Globalization.CultureInfo = Thread.CurrentThread.CurrentCulture
+                                      marshal = New Control
+                                      marshal.CreateControl()
+                                      ready.Set()
+                                      Do
+                                          Thread.CurrentThread.CurrentCulture = If(mainCulture, original)
+                                          GalnoTix.Program.Main()
+                                          mainEnded.Set()
+                                          mainAgain.WaitOne()
+                                      Loop
+                                  End Sub)
+            uiThread.SetApartmentState(ApartmentState.STA)
+            uiThread.IsBackground = True
+            uiThread.Start()
+            ready.WaitOne()
+        Else
+            mainAgain.Set()
+        End If
         WaitFor(Function() GalnoTix.Program.fsplash IsNot Nothing AndAlso Not GalnoTix.Program.fsplash.IsDisposed AndAlso GalnoTix.Program.fsplash.Visible)
     End Sub
 
     ''' <summary>
-    ''' Waits up to ten seconds for the program's message loop to end, as Application.Exit ends it.
+    ''' Waits up to ten seconds for the program's message loop to end, as Application.Exit ends it;
+    ''' whether it ended.
     ''' </summary>
-    Public Sub WaitForExit()
-        uiThread.Join(10000)
-    End Sub
+    Public Function WaitForExit() As Boolean
+        Return mainEnded.WaitOne(10000)
+    End Function
 
     ''' <summary>
     ''' Polls the condition on the UI thread for up to ten seconds.
