@@ -6,7 +6,7 @@ cd "$(dirname "$0")/.."
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 results=tests/results.xml
 rm -f "$results"
-MONO_IOMAP=all xvfb-run -a -s "-screen 0 1024x1024x24" mono "$runner" tests/GalnoTix.Tests/bin/Debug/net48/GalnoTix.Tests.dll -noshadow -parallel none -xml "$results"
+MONO_IOMAP=all xvfb-run -a -s "-screen 0 1024x1024x24" mono "$runner" tests/GalnoTix.Tests/bin/Debug/net48/GalnoTix.Tests.dll -noshadow -appdomains denied -parallel none -xml "$results"
 status=$?
 if [ -f "$results" ]; then
   passed=$(grep -o '<assembly [^>]*' "$results" | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*')

@@ -40,7 +40,7 @@ Friend Module Harness
             StartProgram()
             Return
         End If
-        Repo = AppDomain.CurrentDomain.BaseDirectory
+        Repo = Path.GetDirectoryName(GetType(Harness).Assembly.Location)
         Do Until Directory.Exists(Path.Combine(Repo, "stubs"))
             Repo = Path.GetDirectoryName(Repo.TrimEnd(Path.DirectorySeparatorChar))
         Loop
