@@ -275,8 +275,7 @@ Partial Module UIEngine
                         .TouchListBoxMain.Items.Clear()
                         For i As Integer = 0 To filecounter - 1
                             listitem = New TouchListBox.TouchListItem
-                            listitem.Text = cabfile(i).Substring(cabfile(i).LastIndexOf("\"), cabfile(i).Length - cabfile(i).LastIndexOf("\"))
-                            listitem.Text = listitem.Text.Substring(1)
+                            listitem.Text = IO.Path.GetFileName(cabfile(i))
                             .TouchListBoxMain.Items.Add(listitem)
                         Next
                         .TouchListBoxMain.UpdateList(TouchControls.SlideAnimator.SlideDirection.None)

@@ -78,8 +78,7 @@ Partial Module UIEngine
 
                     For i As Integer = 0 To filecounter - 1
                         listitem = New mirabyte.Mobile.TouchControls.TouchListBox.TouchListItem
-                        listitem.Text = cabfile(i).Substring(cabfile(i).LastIndexOf("\"), (cabfile(i).Length - cabfile(i).LastIndexOf("\")))
-                        listitem.Text = listitem.Text.Substring(1)
+                        listitem.Text = IO.Path.GetFileName(cabfile(i))
                         .TouchListBoxMain.Items.Add(listitem)
                     Next
 

@@ -109,7 +109,7 @@ Public Class AccountDeviceTests
         For Each file As String In files
             IO.File.WriteAllBytes(Path.Combine(folder, file), {1})
         Next
-        Return folder.Replace("/", "\") & "\"
+        Return folder
     End Function
 
     <Fact>
@@ -339,13 +339,12 @@ Public Class AccountDeviceTests
             SetCabsFolder(folder)
             Assert.Empty(Run(Sub() Pick(UI.TouchListBoxMain, 4)))
             Run(Sub() Assert.Equal("CABS : " & folder, UI.CxButtonOption1.Text))
-            ' Mono joins GetFiles' paths with "/", so the name after the last "\" keeps it.
             Dim cabs As String() = Items()
-            Assert.Equal({"/a.cab", "/b.cab"}, cabs.OrderBy(Function(c) c))
+            Assert.Equal({"a.cab", "b.cab"}, cabs.OrderBy(Function(c) c))
             Run(Sub() Pick(UI.TouchListBoxMain, 0))
             Assert.Equal({cabs(0) & " has been deleted"}, Run(Sub() Click(UI.CxButtonControl2)))
             Assert.Equal({cabs(1)}, Items())
-            Assert.Equal({cabs(1).Substring(1), "c.txt"}, Directory.GetFiles(Path.Combine(Root, "cabs1")).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+            Assert.Equal({cabs(1), "c.txt"}, Directory.GetFiles(Path.Combine(Root, "cabs1")).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
         Finally
             Run(Sub() GalnoTix.vars.storecabs = original)
         End Try
@@ -363,7 +362,7 @@ Public Class AccountDeviceTests
             Run(Sub() Pick(UI.TouchListBoxMain, 1))
             Dim cab As String = Items()(1)
             ' A folder in the CAB's place: the delete fails as for a CAB in use.
-            Dim file As String = Path.Combine(Root, "cabs2", cab.Substring(1))
+            Dim file As String = Path.Combine(Root, "cabs2", cab)
             IO.File.Delete(file)
             Directory.CreateDirectory(file)
             Assert.Equal({"Error coult not remove " & cab}, Run(Sub() Click(UI.CxButtonControl2)))
