@@ -102,7 +102,7 @@ Public Class AccountDeviceTests
         Run(Sub() Click(UI.CxButtonControl1))
     End Sub
 
-    ''' <summary>A folder under Root holding the files named, written the handheld's way (\-separated, ending in \).</summary>
+    ''' <summary>A folder under Root holding the files named.</summary>
     Private Function CabFolder(ByVal name As String, ByVal ParamArray files() As String) As String
         Dim folder As String = Path.Combine(Root, name)
         Directory.CreateDirectory(folder)
