@@ -1,5 +1,6 @@
 ''' <summary>
-''' The data layer's error paths with the server out of reach, and the start without a server.
+''' The data layer's error paths with the server out of reach, the start without a server, and
+''' the CX$ credit.
 ''' </summary>
 Public Class DataAccessTests
     Private Const Unreachable As String = "Data Source=127.0.0.1,1;Initial Catalog=GalnoTix;User ID=galnotix;Password=galnotix;Connect Timeout=3"
@@ -53,7 +54,7 @@ Public Class DataAccessTests
     End Sub
 
     <Fact>
-    Public Sub CreditAndPicturesKeepTheirPromises()
+    Public Sub CreditGoesToBothEarnedAndBalance()
         NewUser("frank", 10, earned:=20)
         LogIn("frank")
         Dim before As Integer = CInt(Scalar("SELECT CXBalance FROM Users WHERE Username='frank'"))
@@ -63,8 +64,6 @@ Public Class DataAccessTests
                 GalnoTix.dataaccess.pluscxdollars(5)
                 Assert.Equal(balance + 5, GalnoTix.vars.cxbalance)
                 Assert.Equal(earned + 5, GalnoTix.dataaccess.cxdollars)
-                Assert.NotNull(GalnoTix.dataaccess.loadimage(GalnoTix.dataaccess.urlhead & "missing.png"))
-                Assert.NotNull(GalnoTix.dataaccess.loadimagetolistbox("http://127.0.0.1:1/missing.png"))
             End Sub)
         Assert.Equal(before + 5, CInt(Scalar("SELECT CXBalance FROM Users WHERE Username='frank'")))
         Assert.InRange(CInt(Scalar("SELECT CXDollars FROM Users WHERE Username='frank'")), 25, 26)

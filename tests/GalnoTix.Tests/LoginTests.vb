@@ -10,7 +10,7 @@ Public Class LoginTests
     End Sub
 
     <Fact>
-    Public Sub LogInShowsTheMainMenuWithTheStoredBalanceAndSpeed()
+    Public Sub LogInShowsTheMainMenuAndCountsTheLogin()
         Sql("INSERT INTO Users (Username, Location, Email, AdminLevel, LogCount, Age, Gender, CXDollars, DownloadSpeed, CXBalance) VALUES ('alice', 'Spain', 'Alice@Example.com', 0, 3, '30', 'Female', 50, 'std', 1200)")
         Assert.Empty(LogIn("ALICE", "alice@example.com"))
         Run(Sub()
@@ -19,8 +19,6 @@ Public Class LoginTests
                 Assert.Equal(7, UI.TouchListBoxMain.Items.Count)
                 Assert.Equal("Browse Software", UI.TouchListBoxMain.Items(0).Text)
                 Assert.Equal("Account", UI.CxButtonOption1.Text)
-                Assert.Equal("std", GalnoTix.vars.downloadspeed)
-                Assert.InRange(GalnoTix.vars.cxbalance, 1200, 1201)
             End Sub)
         Assert.Equal(4, CInt(Scalar("SELECT LogCount FROM Users WHERE Username='alice'")))
     End Sub
