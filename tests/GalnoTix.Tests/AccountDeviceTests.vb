@@ -42,8 +42,8 @@ Public Class AccountDeviceTests
     ''' <summary>Picks a folder in the Settings screen's folder dialog.</summary>
     Private Function ChooseFolder(ByVal folder As String) As Action(Of Form)
         Return Sub(box)
-                   Dim dialog As GalnoTix.OpenFileDialogCX.OpenFileDialogCX = CType(box, GalnoTix.OpenFileDialogCX.OpenFileDialogCX)
-                   dialog.TextBoxFolder.Text = folder
+                   Dim dialog As GalnoTix.searchcab = CType(box, GalnoTix.searchcab)
+                   dialog.TextBox1.Text = folder
                    Click(dialog.ButtonOK)
                End Sub
     End Function

@@ -391,8 +391,8 @@ Public Class BrowseTests
                 Click(UI.CxButtonOption2)
             End Sub)
         Run(Sub() Pick(UI.TouchListBoxMain, 1), Sub(box)
-                                                    CType(box, GalnoTix.OpenFileDialogCX.OpenFileDialogCX).TextBoxFolder.Text = folder
-                                                    CType(box, GalnoTix.OpenFileDialogCX.OpenFileDialogCX).ButtonOK.PerformClick()
+                                                    CType(box, GalnoTix.searchcab).TextBox1.Text = folder
+                                                    CType(box, GalnoTix.searchcab).ButtonOK.PerformClick()
                                                 End Sub)
         Run(Sub()
                 Assert.Equal(folder, UI.TouchListBoxMain.Items(1).SubText)
