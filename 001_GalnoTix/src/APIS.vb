@@ -92,12 +92,13 @@ Module APIS
     End Function
 
     ''' <summary>
-    ''' Only EM_GETLINECOUNT is used: the number of lines the text box shows.
+    ''' Only EM_GETLINECOUNT is used: the number of lines the text box shows, counted from the
+    ''' first character's line, which Mono numbers 1.
     ''' </summary>
     Public Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
         Dim box As TextBox = TryCast(Control.FromHandle(hWnd), TextBox)
         If box Is Nothing Or msg <> EM_GETLINECOUNT Then Return 0
-        Return box.GetLineFromCharIndex(box.TextLength) + 1
+        Return box.GetLineFromCharIndex(box.TextLength) - box.GetLineFromCharIndex(0) + 1
     End Function
 
     ''' <summary>

@@ -106,18 +106,19 @@ Namespace mirabyte.Mobile.TouchControls
         Public Property TextColor As Color = Color.Black
         Public Property TextColorSelected As Color = Color.White
 
-        ''' <summary>Repaints a new list, shown from the top.</summary>
+        ''' <summary>Repaints a new list, shown from the top with no item selected.</summary>
         Public Sub UpdateList()
             UpdateList(False)
         End Sub
 
-        ''' <summary>Repaints a new list, shown from the top. No slide animation is drawn.</summary>
+        ''' <summary>Repaints a new list, shown from the top with no item selected. No slide animation is drawn.</summary>
         Public Sub UpdateList(ByVal direction As SlideAnimator.SlideDirection)
             UpdateList(False)
         End Sub
 
-        ''' <summary>Repaints; True keeps the scroll position (same list edited in place), False shows the top.</summary>
+        ''' <summary>Repaints; True keeps the scroll position and selection (same list edited in place), False shows a new list from the top with no item selected.</summary>
         Public Sub UpdateList(ByVal keepPosition As Boolean)
+            If Not keepPosition Then selIndex = -1
             SetScroll(If(keepPosition, scrollY, 0), False)
             Invalidate()
         End Sub

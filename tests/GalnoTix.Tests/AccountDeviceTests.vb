@@ -341,8 +341,12 @@ Public Class AccountDeviceTests
             Run(Sub() Assert.Equal("CABS : " & folder, UI.CxButtonOption1.Text))
             Dim cabs As String() = Items()
             Assert.Equal({"a.cab", "b.cab"}, cabs.OrderBy(Function(c) c))
+            ' Nothing is tapped in the new list: Delete does nothing.
+            Assert.Empty(Run(Sub() Click(UI.CxButtonControl2)))
+            Assert.Equal(cabs, Items())
             Run(Sub() Pick(UI.TouchListBoxMain, 0))
             Assert.Equal({cabs(0) & " has been deleted"}, Run(Sub() Click(UI.CxButtonControl2)))
+            Assert.Empty(Run(Sub() Click(UI.CxButtonControl2)))
             Assert.Equal({cabs(1)}, Items())
             Assert.Equal({cabs(1), "c.txt"}, Directory.GetFiles(Path.Combine(Root, "cabs1")).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
         Finally
