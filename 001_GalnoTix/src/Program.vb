@@ -11,6 +11,7 @@ Module Program
     Public Sub Main()
         SplashScreenform.Show()
         SplashScreenform.Refresh()
+        Application.DoEvents()
         APIS.ISOLangCode = Globalization.CultureInfo.CurrentCulture.TwoLetterISOLanguageName
         vars.load_listboxvars()
         urlhead = My.Settings.urlhead

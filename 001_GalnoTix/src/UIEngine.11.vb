@@ -10,8 +10,6 @@ Partial Module UIEngine
         With UIForm
             Dim oldrates As Integer
             Dim Ratingamnt As Integer
-            ' The counts come from the cached table row, and this method never writes the new
-            ' totals back to that row.
             oldrates = table_apps.Tables(tablename).Rows(.rowno).Item("Rating")
             Ratingamnt = table_apps.Tables(tablename).Rows(.rowno).Item("Ratingamnt")
             oldrates = oldrates + 1
@@ -36,6 +34,9 @@ Partial Module UIEngine
                 .PanelRateApp.Visible = False
                 Return False
             End Try
+            table_apps.Tables(tablename).Rows(.rowno).Item("Rating") = oldrates
+            table_apps.Tables(tablename).Rows(.rowno).Item("Ratingamnt") = Ratingamnt
+            table_apps.Tables(tablename).Rows(.rowno).Item("Actualrating") = Ratingamnt / oldrates
 
             Select Case ISOLangCode
                 Case "es"

@@ -110,7 +110,7 @@ Partial Module UIEngine
                         Call control1_close()
                         .CxButtonControl2.Text = "<"
                         .CxButtonControl2.textleft = False
-                        .CxButtonOption2.Refresh()
+                        .CxButtonControl2.Refresh()
                         .CxButtonControl3.Text = ">"
                         .CxButtonControl3.textleft = False
                         .CxButtonControl3.Refresh()
@@ -191,7 +191,7 @@ Partial Module UIEngine
                     Call control1_close()
                     .CxButtonControl2.Text = "<"
                     .CxButtonControl2.textleft = False
-                    .CxButtonOption2.Refresh()
+                    .CxButtonControl2.Refresh()
                     .CxButtonControl3.Text = ">"
                     .CxButtonControl3.textleft = False
                     .CxButtonControl3.Refresh()

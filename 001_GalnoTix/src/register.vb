@@ -127,7 +127,7 @@ Public Class register
         ' This centres the label across the form. For example, a 240-wide form and a 144-wide
         ' label give Left = 48.
         Labelstatus.Left = (Me.Width - Labelstatus.Width) / 2
-        Labelstatus.Height = (Me.Height - Labelstatus.Height) / 2
+        Labelstatus.Top = (Me.Height - Labelstatus.Height) / 2
         Labelstatus.Visible = True
         Labelstatus.Refresh()
 

@@ -360,7 +360,7 @@ Public Class startup
 
     End Sub
 
-    Private Sub CheckBoxremember_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxremember.CheckStateChanged
+    Private Sub CheckBoxremember_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxremember.CheckedChanged
         Dim sw As StreamWriter
         If CheckBoxremember.Checked = True Then
             Try

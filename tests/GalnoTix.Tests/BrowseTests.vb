@@ -303,7 +303,8 @@ Public Class BrowseTests
 
     <Fact>
     Public Sub RatingAnAppAddsTheVoteOnceOnly()
-        App("Rated App", "Browse Rated", rating:=3, ratingamnt:=10, actual:=3.3)
+        App("Rated App", "Browse Rated", rating:=3, ratingamnt:=10, actual:=3.3, subdate:="2021-01-01")
+        App("Other Rated App", "Browse Rated")
         OpenApp("Browse Rated")
         Assert.Equal({"You have sucessfully posted your rating"}, Run(Sub()
                                                                          Pick(UI.TouchListBoxTitle, 1)
@@ -316,6 +317,16 @@ Public Class BrowseTests
                                                                  Pick(UI.TouchListBoxTitle, 1)
                                                                  Assert.False(UI.PanelRateApp.Visible)
                                                              End Sub))
+        ' After another app is rated, the first may be rated again: both its votes count.
+        For Each app As Integer In {1, 0}
+            Run(Sub()
+                    Click(UI.CxButtonControl1)
+                    Pick(UI.TouchListBoxMain, app)
+                    Pick(UI.TouchListBoxTitle, 1)
+                    Click(UI.Button5)
+                End Sub)
+        Next
+        Assert.Equal({5.0, 19.0, 3.8}, {"Rating", "Ratingamnt", "Actualrating"}.Select(Function(column) CDbl(Scalar("SELECT " & column & " FROM MainApps WHERE Title='Rated App'"))))
     End Sub
 
     <Fact>

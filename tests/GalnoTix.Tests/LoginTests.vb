@@ -49,11 +49,9 @@ Public Class LoginTests
                 Assert.True(restarted.CheckBoxremember.Checked)
                 restarted.TextBoxemail.Text = "other@example.com"
                 Assert.False(restarted.CheckBoxremember.Checked)
-                Click(restarted.CheckBoxremember)
-                Click(restarted.CheckBoxremember)
+                Assert.False(File.Exists(remembered))
                 restarted.Dispose()
             End Sub)
-        Assert.False(File.Exists(remembered))
     End Sub
 
     <Fact>
