@@ -120,8 +120,8 @@ Public Class CXAppButton
         'graphics object of offscreenbuffer
         Dim offscreendc As Graphics = Graphics.FromImage(buffer)
 
-        'if button is not pushed draw it up
-        If bpushed = True Then
+        'if button is not pushed draw it up; without a pressed image it is drawn up while pushed
+        If bpushed = True And Not pressedimage Is Nothing Then
 
         Else
             If backimage Is Nothing Then
@@ -133,8 +133,8 @@ Public Class CXAppButton
             End If
         End If
 
-        ' Only one of the raised and pressed faces is drawn, chosen by bpushed; the border and
-        ' content go on top of either.
+        ' Only one of the raised and pressed faces is drawn, chosen by bpushed and whether a
+        ' pressed image is set; the border and content go on top of either.
         If bpushed = True Then
             If pressedimage Is Nothing Then
 
@@ -146,7 +146,7 @@ Public Class CXAppButton
         End If
        
         'draw black border
-        offscreendc.DrawRectangle(New Pen(Color.Black), 0, 0, Me.Width - 1, Me.Height - 1)
+        offscreendc.DrawRectangle(Pens.Black, 0, 0, Me.Width - 1, Me.Height - 1)
 
         'if absolutely no annoying image given
         If appimage Is Nothing Then
@@ -159,14 +159,16 @@ Public Class CXAppButton
             ' become transparent.
             offscreendc.DrawImage(appimage, New Rectangle(6, 6, (Me.Height - 12) / 3 * 2, Me.Height - 12), _
                                   0, 0, appimage.Width, appimage.Height, GraphicsUnit.Pixel, imageattrs)
+            imageattrs.Dispose()
 
         End If
 
         Dim titletextsize As SizeF = pe.Graphics.MeasureString(titletext, titletextfont)
+        Dim textbrush As New SolidBrush(Me.ForeColor)
         ' The column x uses Height - 8 while the icon uses Height - 12, leaving about 6.7 pixels
         ' between them for Height 60.
         offscreendc.DrawString(titletext, titletextfont, _
-                               New SolidBrush(Me.ForeColor), 10 + (Me.Height - 8) / 3 * 2, (Me.Height - titletextsize.Height) / 4)
+                               textbrush, 10 + (Me.Height - 8) / 3 * 2, (Me.Height - titletextsize.Height) / 4)
 
         'draw rating image
         If ratingimage Is Nothing Then
@@ -185,6 +187,7 @@ Public Class CXAppButton
             offscreendc.DrawImage(ratingimage, New Rectangle(lx, ly + (Me.Height - ly - ratingimage.Height) / 2, _
                                                              ratingimage.Width, ratingimage.Height), _
                                   0, 0, ratingimage.Width, ratingimage.Height, GraphicsUnit.Pixel, imageattrsr)
+            imageattrsr.Dispose()
         End If
 
         Dim dx As Integer = 10 + (Me.Height - 8) / 3 * 2
@@ -194,12 +197,12 @@ Public Class CXAppButton
 
         If ratingimage Is Nothing Then
             offscreendc.DrawString(downloadstext, downloadstextfont, _
-                                   New SolidBrush(Me.ForeColor), dx + 10 + 0, dy + (Me.Height - dy - downloadstextsize.Height) / 2)
+                                   textbrush, dx + 10 + 0, dy + (Me.Height - dy - downloadstextsize.Height) / 2)
             'no rating image, draw download text below the title text
         Else
             ' Placed 10 pixels after the rating image's right edge.
             offscreendc.DrawString(downloadstext, downloadstextfont, _
-                                   New SolidBrush(Me.ForeColor), dx + 10 + ratingimage.Width, dy + (Me.Height - dy - downloadstextsize.Height) / 2)
+                                   textbrush, dx + 10 + ratingimage.Width, dy + (Me.Height - dy - downloadstextsize.Height) / 2)
             'draw the download text neatly next to the ratingimage
 
         End If
@@ -210,6 +213,7 @@ Public Class CXAppButton
         'Dispose of the buffer and graphic objects
         buffer.Dispose()
         offscreendc.Dispose()
+        textbrush.Dispose()
     End Sub
 
 

@@ -81,7 +81,8 @@ Public Class CXButton
         'graphics object of offscreenbuffer
         Dim offscreendc As Graphics = Graphics.FromImage(buffer)
 
-        If bpushed = True Then
+        ' Without a pressed image the button is drawn raised while pressed.
+        If bpushed = True And Not pressedimage Is Nothing Then
             'draws button as pressed.
 
             If pressedimage Is Nothing Then
@@ -105,11 +106,12 @@ Public Class CXButton
         End If
 
         'draw black border
-        offscreendc.DrawRectangle(New Pen(Color.Black), 0, 0, Me.Width - 1, Me.Height - 1)
+        offscreendc.DrawRectangle(Pens.Black, 0, 0, Me.Width - 1, Me.Height - 1)
 
         ' The text is laid out from this size; for example, Height 40 and text height 14 give y =
         ' 13.
         Dim titletextsize As SizeF = pe.Graphics.MeasureString(Text, Me.Font)
+        Dim textbrush As New SolidBrush(Me.ForeColor)
 
         'draws image if textleft
         If tleft = True Then
@@ -123,22 +125,24 @@ Public Class CXButton
                 imageattrs.SetColorKey(Color.White, Color.White)
                 'draw  app image
                 offscreendc.DrawImage(appimage, New Rectangle(8, Me.Height / 4, Me.Height / 2, Me.Height / 2), 0, 0, appimage.Width, appimage.Height, GraphicsUnit.Pixel, imageattrs)
+                imageattrs.Dispose()
             End If
             ' The text starts 4 pixels right of the icon's edge (8 + Height / 2 + 4), even when no
             ' appimage is drawn.
             offscreendc.DrawString(Me.Text, Me.Font, _
-                                   New SolidBrush(Me.ForeColor), 12 + Me.Height / 2, (Me.Height - titletextsize.Height) / 2)
+                                   textbrush, 12 + Me.Height / 2, (Me.Height - titletextsize.Height) / 2)
         End If
         'draw text centered if textleft false
         If tleft = False Then
             offscreendc.DrawString(Me.Text, Me.Font, _
-                                         New SolidBrush(Me.ForeColor), (Me.Width - titletextsize.Width) / 2, (Me.Height - titletextsize.Height) / 2)
+                                         textbrush, (Me.Width - titletextsize.Width) / 2, (Me.Height - titletextsize.Height) / 2)
         End If
         'draw our buffer to the screen   
         pe.Graphics.DrawImage(buffer, 0, 0)
         'Dispose of the buffer and graphic objects
         buffer.Dispose()
         offscreendc.Dispose()
+        textbrush.Dispose()
     End Sub
 
     ''' <summary>

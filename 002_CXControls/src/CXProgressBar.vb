@@ -57,10 +57,10 @@ Public Class CXProgressBar
         Dim offscreendc As Graphics = Graphics.FromImage(buffer)
 
         ' The buffer is filled white so the part of the bar not covered by the fill shows white.
-        offscreendc.FillRectangle(New SolidBrush(Color.White), 0, 0, Me.Width, Me.Height)
+        offscreendc.FillRectangle(Brushes.White, 0, 0, Me.Width, Me.Height)
 
         'draw border
-        offscreendc.DrawRectangle(New Pen(Color.Black), 0, 0, Me.Width - 2, Me.Height - 2)
+        offscreendc.DrawRectangle(Pens.Black, 0, 0, Me.Width - 1, Me.Height - 1)
 
        
         'draw fill image
@@ -77,14 +77,16 @@ Public Class CXProgressBar
         'draw text
         Dim titletextsize As SizeF = pe.Graphics.MeasureString(Text, Font)
         ' Drawn after the fill so the text stays on top of it, centred on the whole control.
+        Dim textbrush As New SolidBrush(ForeColor)
         offscreendc.DrawString(Text, Font, _
-                               New SolidBrush(ForeColor), (Me.Width - titletextsize.Width) / 2, (Me.Height - titletextsize.Height) / 2)
+                               textbrush, (Me.Width - titletextsize.Width) / 2, (Me.Height - titletextsize.Height) / 2)
 
         'draw buffer to screen
         pe.Graphics.DrawImage(buffer, 0, 0)
 
         buffer.Dispose()
         offscreendc.Dispose()
+        textbrush.Dispose()
     End Sub
 #End Region
 
