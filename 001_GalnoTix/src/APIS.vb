@@ -28,11 +28,13 @@ Module APIS
     End Structure
 
     ''' <summary>
-    ''' The bitmap as PNG file bytes.
+    ''' The bitmap as PNG file bytes. The bitmap is released: every caller hands in a list icon
+    ''' just fetched, which it keeps only as these bytes.
     ''' </summary>
     Public Function bitmpatoarray(ByVal bmp As Bitmap) As Byte()
         Using stream As New MemoryStream
             bmp.Save(stream, ImageFormat.Png)
+            bmp.Dispose()
             Return stream.ToArray()
         End Using
     End Function

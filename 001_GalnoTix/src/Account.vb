@@ -53,7 +53,13 @@ Public Class Account
             c.CommandText = cmdString
             c.Parameters.AddWithValue("@tryUsername", TextBoxUserName.Text)
 
-            reader = c.ExecuteReader
+            Try
+                reader = c.ExecuteReader
+            Catch ex As Exception
+                ' Stays in Submit mode so the user can try again.
+                MessageBox.Show("Error updating database, username not changed", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                Exit Sub
+            End Try
 
             ' Any matching row counts as taken, including the user's own current name.
             If reader.Read Then 'found so username taken

@@ -317,11 +317,11 @@ Public Class EXEScan
         Try
             ' The file is named after the program and opened without append, so an existing
             ' shortcut with the same name is replaced.
-            Dim tw As StreamWriter = New StreamWriter("\windows\start menu\programs\" + appnames(currentapp) + ".lnk", False)
-            ' write a line of text to the file
-            tw.WriteLine(pathlen.ToString + "#" + """" + apppath(currentapp) + """")
-            ' close the stream
-            tw.Close()
+            Using tw As StreamWriter = New StreamWriter("\windows\start menu\programs\" + appnames(currentapp) + ".lnk", False)
+                ' write a line of text to the file
+                tw.WriteLine(pathlen.ToString + "#" + """" + apppath(currentapp) + """")
+                ' the stream is closed at End Using, also when the write fails
+            End Using
             MessageBox.Show("Shortcut added to" + Chr(13) + "Start / Programs", "", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
         Catch ex As Exception
             MessageBox.Show("Error adding shortcut", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
@@ -333,7 +333,7 @@ Public Class EXEScan
         Try
             ' The search text is the program name with ".exe" added, placed after the fixed query
             ' prefix.
-            System.Diagnostics.Process.Start("windows\iexplore.exe", "http://www.google.com/m?q=windows+mobile+" + appnames(currentapp) + ".exe")
+            System.Diagnostics.Process.Start("windows\iexplore.exe", "http://www.google.com/m?q=windows+mobile+" + Uri.EscapeDataString(appnames(currentapp)) + ".exe")
         Catch ex As Exception
             MessageBox.Show("Error attempting to open Internet Explorer")
         End Try

@@ -7,6 +7,10 @@ Public Class InputPosts
     ''' MaxLength in setupscreen, and maxlines is checked on every text change.
     ''' </summary>
     Public maxlines, maxchrs As Integer
+    ''' <summary>
+    ''' The text as it stood within maxlines, before the latest change.
+    ''' </summary>
+    Private lasttext As String = ""
     Public screenwidth As Integer
     ''' <summary>
     ''' Records the starting width so TimerScreen_Tick can tell when the screen size changes.
@@ -344,7 +348,7 @@ Public Class InputPosts
                             End If
                             rd.Close()
                         Catch ex As Exception
-
+                            If Not rd Is Nothing Then rd.Close()
                         End Try
 
                         .TouchListBoxMain.Items.Add(myItem)
@@ -701,9 +705,8 @@ Public Class InputPosts
         If returnvalue > maxlines Then
 
             Dim t As String
-            ' Drops the last two characters, the length of a CR+LF pair, to undo the entry that
-            ' went past the limit.
-            t = TextBoxInput.Text.Substring(0, TextBoxInput.TextLength - 2)
+            ' Goes back to the text before the entry that went past the limit.
+            t = lasttext
 
             Select Case ISOLangCode
                 Case "es"
@@ -727,13 +730,14 @@ Public Class InputPosts
             TextBoxInput.Text = ""
             TextBoxInput.Invalidate()
             TextBoxInput.Text = t
-            ' Puts the caret one character before the end of the restored text.
-            TextBoxInput.SelectionStart = TextBoxInput.TextLength - 1
+            ' Puts the caret at the end of the restored text.
+            TextBoxInput.SelectionStart = TextBoxInput.TextLength
         Else
             ' Remaining characters are maxchrs minus the current length. With maxchrs 200 and 37
             ' typed, the label reads "163 Chrs".
             LabelChrs.Text = (maxchrs - TextBoxInput.TextLength).ToString & " Chrs"
             LabelChrs.Update()
+            lasttext = TextBoxInput.Text
         End If
     End Sub
 

@@ -10,8 +10,8 @@ Partial Module UIEngine
         With UIForm
             Dim oldrates As Integer
             Dim Ratingamnt As Integer
-            oldrates = table_apps.Tables(tablename).Rows(.rowno).Item("Rating")
-            Ratingamnt = table_apps.Tables(tablename).Rows(.rowno).Item("Ratingamnt")
+            oldrates = currentcount("SELECT Rating FROM MainApps WHERE Recno=@ID", table_apps.Tables(tablename).Rows(.rowno).Item("Recno"), table_apps.Tables(tablename).Rows(.rowno).Item("Rating"))
+            Ratingamnt = currentcount("SELECT Ratingamnt FROM MainApps WHERE Recno=@ID", table_apps.Tables(tablename).Rows(.rowno).Item("Recno"), table_apps.Tables(tablename).Rows(.rowno).Item("Ratingamnt"))
             oldrates = oldrates + 1
             Ratingamnt = Ratingamnt + rateno
 

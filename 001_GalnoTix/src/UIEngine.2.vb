@@ -273,7 +273,7 @@ Partial Module UIEngine
                 If UIForm.Tag = "TopTitles" Then
                     With UIForm
 
-                        .CxButtonControl1.Width = .Width / 3
+                        .CxButtonControl1.Width = .Width / 4
                         .CxButtonControl1.Height = .Height / 10
                         .CxButtonControl2.Size = .CxButtonControl1.Size
                         .CxButtonControl3.Size = .CxButtonControl1.Size
@@ -505,7 +505,7 @@ Partial Module UIEngine
                                 .CxButtonControl1.Width = .Width / 3
                                 .CxButtonControl1.Height = .Height / 10
                                 .CxButtonOption1.Width = .Width
-                                .CxButtonControl1.Height = .Height / 10
+                                .CxButtonOption1.Height = .Height / 10
                                 .CxButtonOption1.Top = 0
                                 .CxButtonOption1.Left = 0
                                 .TouchListBoxMain.Width = .Width

@@ -156,6 +156,7 @@ Partial Module UIEngine
                                 End If
                                 dr.Close()
                             Catch ex As Exception
+                                If Not dr Is Nothing Then dr.Close()
                             End Try
                             .TouchListBoxMain.Items.Add(listitem)
 
@@ -772,7 +773,7 @@ Partial Module UIEngine
                         End If
                         dr.Close()
                     Catch ex As Exception
-
+                        If Not dr Is Nothing Then dr.Close()
                     End Try
                     .Tag = "TitleDisplay"
                     UIsetupscreen()
@@ -862,6 +863,7 @@ Partial Module UIEngine
                     End While
                     dr.Close()
                 Catch ex As Exception
+                    If Not dr Is Nothing Then dr.Close()
                     MSGserver_connectionerror()
                     Exit Sub
                 End Try
@@ -1045,6 +1047,7 @@ Partial Module UIEngine
                         End While
                         dataread.Close()
                     Catch ex As Exception
+                        If Not dataread Is Nothing Then dataread.Close()
                         MSGserver_connectionerror()
                         Exit Sub
                     End Try
@@ -1090,6 +1093,7 @@ Partial Module UIEngine
                         i = dataread.Item(0)
                         dataread.Close()
                     Catch ex As Exception
+                        If Not dataread Is Nothing Then dataread.Close()
                         MSGserver_connectionerror()
                         Exit Sub
                     End Try

@@ -357,7 +357,7 @@ Partial Module UIEngine
                             System.Threading.Thread.Sleep(300)
                         End If
                     End If
-                    .CxProgressBar.FillValue = 20 + (85 / nooftitles) * (i)
+                    .CxProgressBar.FillValue = 20 + (75 / nooftitles) * (i)
                     .CxProgressBar.Refresh()
                 Next
                 .CxProgressBar.Visible = False
@@ -429,6 +429,7 @@ Partial Module UIEngine
                             End If
                             myreader.Close()
                         Catch ex As Exception
+                            If Not myreader Is Nothing Then myreader.Close()
                         End Try
 
                         .TouchListBoxMain.Items.Add(listitem)
@@ -594,7 +595,7 @@ Partial Module UIEngine
                         cmdSql = "UPDATE Wallpapers SET Downloads=@Downloads WHERE PaperID=@PaperID"
 
                         mycommand.CommandText = cmdSql
-                        mycommand.Parameters.AddWithValue("@Downloads", wallpaper_table.Tables("wallpapers").Rows(UIForm.wallpaperrowno).Item("Downloads") + 1)
+                        mycommand.Parameters.AddWithValue("@Downloads", currentcount("SELECT Downloads FROM Wallpapers WHERE PaperID=@ID", wallpaper_table.Tables("wallpapers").Rows(UIForm.wallpaperrowno).Item("PaperID"), wallpaper_table.Tables("wallpapers").Rows(UIForm.wallpaperrowno).Item("Downloads")) + 1)
                         mycommand.Parameters.AddWithValue("@PaperID", wallpaper_table.Tables("wallpapers").Rows(UIForm.wallpaperrowno).Item("PaperID"))
 
                         Try

@@ -136,8 +136,8 @@ Partial Module UIEngine
 
                     End If
                     ' This runs even after the rows run out, so the bar still advances. With
-                    ' nooftitles = 10 and ct = 3 the value is 20 + 8.5 * 3 = 45.5.
-                    .CxProgressBar.FillValue = 20 + ((85 / nooftitles) * ct)
+                    ' nooftitles = 10 and ct = 3 the value is 20 + 7.5 * 3 = 42.5.
+                    .CxProgressBar.FillValue = 20 + ((75 / nooftitles) * ct)
                     .CxProgressBar.Refresh()
                 Next
 
@@ -208,7 +208,7 @@ Partial Module UIEngine
 
                             check_reader.Close()
                         Catch ex As Exception
-
+                            If Not check_reader Is Nothing Then check_reader.Close()
                         End Try
 
                         .TouchListBoxMain.Items.Add(nt)

@@ -143,7 +143,7 @@ Partial Module UIEngine
 
                 End If
 
-                form.CxProgressBar.FillValue = 20 + (85 / nooftitles) * no
+                form.CxProgressBar.FillValue = 20 + (75 / nooftitles) * no
                 form.CxProgressBar.Refresh()
 
             Next
@@ -206,14 +206,15 @@ Partial Module UIEngine
                         command.CommandText = strSQL
                         command.Connection = galnotixcon
                         command.Parameters.AddWithValue("@TopicID", table_topics.Tables.Item("Topics").Rows(p_topics).Item("TopicID"))
+                        Dim dr As SqlDataReader = Nothing
                         Try
-                            Dim dr As SqlDataReader = command.ExecuteReader()
+                            dr = command.ExecuteReader()
                             If dr.Read Then
                                 item.SubText = "(" & dr(0).ToString & " Posts)"
                             End If
                             dr.Close()
                         Catch ex As Exception
-
+                            If Not dr Is Nothing Then dr.Close()
                         End Try
 
                         form.TouchListBoxMain.Items.Add(item)
@@ -500,7 +501,7 @@ Partial Module UIEngine
                     command = galnotixcon.CreateCommand()
                     Dim strSQL As String = "UPDATE MainApps SET Downloads=@Downloads WHERE Recno=@Recno"
                     command.CommandText = strSQL
-                    command.Parameters.AddWithValue("@Downloads", table_apps.Tables.Item(tablename).Rows(uiform.rowno).Item("Downloads") + 1)
+                    command.Parameters.AddWithValue("@Downloads", currentcount("SELECT Downloads FROM MainApps WHERE Recno=@ID", table_apps.Tables.Item(tablename).Rows(uiform.rowno).Item("Recno"), table_apps.Tables.Item(tablename).Rows(uiform.rowno).Item("Downloads")) + 1)
                     command.Parameters.AddWithValue("@Recno", table_apps.Tables.Item(tablename).Rows(uiform.rowno).Item("Recno"))
 
                     Try

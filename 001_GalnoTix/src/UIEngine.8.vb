@@ -153,8 +153,8 @@ Partial Module UIEngine
                             End If
                         End If
                         ' Runs on every pass, whether or not a row was added. With nooftitles =
-                        ' 10, pass 5 sets 20 + 8.5 * 5 = 62.5.
-                        .CxProgressBar.FillValue = (20 + (85 / nooftitles) * counter)
+                        ' 10, pass 5 sets 20 + 7.5 * 5 = 57.5.
+                        .CxProgressBar.FillValue = (20 + (75 / nooftitles) * counter)
                         .CxProgressBar.Refresh()
                     Next counter
 
@@ -234,7 +234,7 @@ Partial Module UIEngine
                                 End If
                                 myReader.Close()
                             Catch ex As Exception
-
+                                If Not myReader Is Nothing Then myReader.Close()
                             End Try
 
 
@@ -519,7 +519,7 @@ Partial Module UIEngine
                         Case "it"
                             myitem6.Text = "Quantità di argomenti da visualizzare"
                         Case "ru"
-                            myitem6.Text = "Cantidad de temas para mostrar"
+                            myitem6.Text = "количество разделов для отображения"
                         Case Else
                             myitem6.Text = "Amount of topics to display"
                     End Select

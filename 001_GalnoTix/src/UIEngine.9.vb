@@ -136,9 +136,9 @@ Partial Module UIEngine
 
                     End If
                     ' The bar jumps from 10 to 20 on the first pass. With nooftitles = 10, i = 1
-                    ' gives 28.5 and i = 10 gives 105. When nooftitles is 0 the body never runs,
+                    ' gives 27.5 and i = 10 gives 95. When nooftitles is 0 the body never runs,
                     ' so nothing divides by it.
-                    .CxProgressBar.FillValue = 20 + ((85 / nooftitles) * i)
+                    .CxProgressBar.FillValue = 20 + ((75 / nooftitles) * i)
                     .CxProgressBar.Refresh()
                 Next
 
@@ -211,14 +211,15 @@ Partial Module UIEngine
                         cmd.Parameters.AddWithValue("@TopicID", table_topics.Tables("Topics").Rows(p_topics).Item("TopicID"))
 
                         ' A failed lookup is ignored and the topic is listed without a post count.
+                        Dim datareader As SqlDataReader = Nothing
                         Try
-                            Dim datareader As SqlDataReader = cmd.ExecuteReader()
+                            datareader = cmd.ExecuteReader()
                             If datareader.Read() = True Then
                                 t1.SubText = "(" + datareader.Item(0).ToString() + " Posts)"
                             End If
                             datareader.Close()
                         Catch ex As Exception
-
+                            If Not datareader Is Nothing Then datareader.Close()
                         End Try
 
                         .TouchListBoxMain.Items.Add(t1)
@@ -461,9 +462,9 @@ Partial Module UIEngine
                         End If
 
                     End If
-                    ' With nooftitles = 10, i = 10 gives 105. The bar advances even for skipped
+                    ' With nooftitles = 10, i = 10 gives 95. The bar advances even for skipped
                     ' slots.
-                    .CxProgressBar.FillValue = 20 + ((85 / nooftitles) * i)
+                    .CxProgressBar.FillValue = 20 + ((75 / nooftitles) * i)
                     .CxProgressBar.Refresh()
                 Next
                 .CxProgressBar.Visible = False

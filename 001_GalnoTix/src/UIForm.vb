@@ -135,9 +135,9 @@ Public Class UIForm
             PictureBoxScr.Top = 0
             PictureBoxScr.Height = Me.Height - CxButtonControl1.Height
             PictureBoxScr.Width = Me.Width
-            ' Images larger than the form are shrunk to fit. Smaller ones are centred at their own
-            ' size.
-            If CType(scrshot, Image).Width > Me.Width Or CType(scrshot, Image).Height > Me.Height Then 'Set size mode of image
+            ' Images larger than the picture box are shrunk to fit. Smaller ones are centred at
+            ' their own size.
+            If CType(scrshot, Image).Width > PictureBoxScr.Width Or CType(scrshot, Image).Height > PictureBoxScr.Height Then 'Set size mode of image
                 PictureBoxScr.SizeMode = PictureBoxSizeMode.StretchImage
             Else
                 PictureBoxScr.SizeMode = PictureBoxSizeMode.CenterImage
@@ -185,7 +185,7 @@ Public Class UIForm
     Private Sub PictureBoxAds_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBoxAds.Click
         idledetect = 0
         Try
-            Process.Start("windows\iexplore.exe", adlink)
+            If adclickable Then Process.Start("windows\iexplore.exe", adlink)
         Catch ex As Exception
             MessageBox.Show("Error opening Internet Explorer")
         End Try

@@ -156,6 +156,21 @@ Module dataaccess
     End Function
 
     ''' <summary>
+    ''' The count that sql, one int column of the row whose key is @ID, reads on the server now,
+    ''' or cached when the server does not answer: a count is raised from this, not from the row
+    ''' cached when the list was loaded, so that what others added since is kept.
+    ''' </summary>
+    Public Function currentcount(ByVal sql As String, ByVal id As Object, ByVal cached As Integer) As Integer
+        Dim cmd As New SqlCommand(sql, galnotixcon)
+        cmd.Parameters.AddWithValue("@ID", id)
+        Try
+            Return CInt(cmd.ExecuteScalar())
+        Catch ex As Exception
+            Return cached
+        End Try
+    End Function
+
+    ''' <summary>
     ''' The server's date and time, so that posts sort the same for every user.
     ''' </summary>
     Public Function getservertime() As DateTime
@@ -198,8 +213,8 @@ Module dataaccess
 
     Private Function fetchimage(ByVal url As String, ByVal fallback As Bitmap) As Bitmap
         Try
-            Using response As WebResponse = WebRequest.Create(url).GetResponse(), stream As Stream = response.GetResponseStream()
-                Return New Bitmap(Image.FromStream(stream))
+            Using response As WebResponse = WebRequest.Create(url).GetResponse(), stream As Stream = response.GetResponseStream(), picture As Image = Image.FromStream(stream)
+                Return New Bitmap(picture)
             End Using
         Catch ex As Exception
             Return fallback

@@ -138,7 +138,15 @@ Public Class register
         cmyddba.Parameters.AddWithValue("@tryUsername", TextBoxUserName.Text)
         ' SqlConnection allows only one open reader at a time. The reader must be closed on both
         ' branches before the same connection runs the INSERT.
-        Dim olesysor As SqlClient.SqlDataReader = cmyddba.ExecuteReader()
+        Dim olesysor As SqlClient.SqlDataReader
+        Try
+            olesysor = cmyddba.ExecuteReader()
+        Catch ex As Exception
+            MSGserver_connectionerror()
+            Labelstatus.Visible = False
+            Me.MenuItem2.Enabled = True
+            Exit Sub
+        End Try
 
         ' Any row with this username counts as taken.
         If olesysor.Read Then

@@ -180,6 +180,12 @@ Public Class AccountDeviceTests
                     Next
                     box.TextBoxUserName.Text = "dvk"
                     Assert.Equal({"Enter a username between 4 and 15 characters in length"}, tap(box.Button1))
+                    ' Without the server the look-up fails with a message, and Submit stays.
+                    box.TextBoxUserName.Text = "dvfree"
+                    GalnoTix.dataaccess.galnotixcon.Close()
+                    Assert.Equal({"Error updating database, username not changed"}, tap(box.Button1))
+                    GalnoTix.dataaccess.galnotixcon.Open()
+                    Assert.Equal("Submit", box.Button1.Text)
                 End Sub)
         Assert.Equal(2, CInt(Scalar("SELECT COUNT(*) FROM Users WHERE Username IN ('dvtaken', 'dvkeep')")))
         Run(Sub() Assert.Equal("dvkeep", GalnoTix.dataaccess.username))

@@ -205,6 +205,7 @@ Public Class BrowseTests
                 Assert.Equal("TopTitles", UI.Tag)
                 Assert.Equal({"Top New 1.0", "Top Two Votes 1.0", "Top Old 1.0"}, mine())
                 Assert.Equal("Home", UI.CxButtonControl4.Text)
+                Assert.InRange(UI.CxButtonControl4.Left, 0, UI.Width - UI.CxButtonControl4.Width \ 2)
                 Click(UI.CxButtonControl1)
             End Sub)
         TapCat("Top Rated")
@@ -306,13 +307,15 @@ Public Class BrowseTests
         App("Rated App", "Browse Rated", rating:=3, ratingamnt:=10, actual:=3.3, subdate:="2021-01-01")
         App("Other Rated App", "Browse Rated")
         OpenApp("Browse Rated")
+        ' Another user's vote after the list was loaded is kept.
+        Sql("UPDATE MainApps SET Rating=4, Ratingamnt=15 WHERE Title='Rated App'")
         Assert.Equal({"You have sucessfully posted your rating"}, Run(Sub()
                                                                          Pick(UI.TouchListBoxTitle, 1)
                                                                          Assert.True(UI.PanelRateApp.Visible)
                                                                          Click(UI.Button4)
                                                                          Assert.False(UI.PanelRateApp.Visible)
                                                                      End Sub))
-        Assert.Equal({4.0, 14.0, 3.5}, {"Rating", "Ratingamnt", "Actualrating"}.Select(Function(column) CDbl(Scalar("SELECT " & column & " FROM MainApps WHERE Title='Rated App'"))))
+        Assert.Equal({5.0, 19.0, 3.8}, {"Rating", "Ratingamnt", "Actualrating"}.Select(Function(column) CDbl(Scalar("SELECT " & column & " FROM MainApps WHERE Title='Rated App'"))))
         Assert.Equal({"You have already rated this App"}, Run(Sub()
                                                                  Pick(UI.TouchListBoxTitle, 1)
                                                                  Assert.False(UI.PanelRateApp.Visible)
@@ -326,7 +329,7 @@ Public Class BrowseTests
                     Click(UI.Button5)
                 End Sub)
         Next
-        Assert.Equal({5.0, 19.0, 3.8}, {"Rating", "Ratingamnt", "Actualrating"}.Select(Function(column) CDbl(Scalar("SELECT " & column & " FROM MainApps WHERE Title='Rated App'"))))
+        Assert.Equal({6.0, 24.0, 4.0}, {"Rating", "Ratingamnt", "Actualrating"}.Select(Function(column) CDbl(Scalar("SELECT " & column & " FROM MainApps WHERE Title='Rated App'"))))
     End Sub
 
     <Fact>
@@ -419,6 +422,7 @@ Public Class BrowseTests
     Public Sub AdsShowAnAdsRowOnTheListScreensAndATapOpensItsLink()
         WebFiles("ads/browse.png") = Png(6, 1)
         Sql("INSERT INTO Ads (AdPicHead, AdLink, Clickable) VALUES ('ads/browse.png', 'http://ads.example/browse', 1)")
+        Sql("INSERT INTO Ads (AdPicHead, AdLink, Clickable) VALUES ('ads/browse.png', 'http://ads.example/still', 0)")
         App("Advertised App", "Browse Ads")
         ' The ads are read when the program starts: exit from the main menu and start it again.
         OpenCats()
@@ -434,8 +438,15 @@ Public Class BrowseTests
         Run(Sub()
                 Assert.Equal(New Size(6, 1), UI.PictureBoxAds.Image.Size)
                 Assert.True(UI.PictureBoxAds.Height > 0)
+                ' The ad that is not clickable opens nothing.
+                Do Until UI.adlink = "http://ads.example/still"
+                    UI.showad()
+                Loop
+                Click(UI.PictureBoxAds)
+                UI.showad()
                 Click(UI.PictureBoxAds)
             End Sub)
         Browsed("http://ads.example/browse")
+        Assert.DoesNotContain("http://ads.example/still", File.ReadAllLines(Path.Combine(Root, "windows", "iexplore.log")))
     End Sub
 End Class

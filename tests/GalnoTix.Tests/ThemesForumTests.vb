@@ -199,8 +199,9 @@ Public Class ThemesForumTests
                 Forms.InputPosts.TextBoxInput.Text = "Short" & tag.Substring(0, 5)
             End Sub)
         Assert.Equal({"Enter a topic length > 10 chrs"}, Run(Sub() Click(Forms.InputPosts.CxButtonControl2)))
-        ' Two lines are allowed: a third is refused and cut off.
-        Assert.Equal({"Only 2 lines permitted"}, Run(Sub() Forms.InputPosts.TextBoxInput.Text = "Topic " & tag & vbCrLf & "two" & vbCrLf))
+        ' Two lines are allowed: a third is refused and the text goes back to the two.
+        Run(Sub() Forms.InputPosts.TextBoxInput.Text = "Topic " & tag & vbCrLf & "two")
+        Assert.Equal({"Only 2 lines permitted"}, Run(Sub() Forms.InputPosts.TextBoxInput.AppendText(vbCrLf)))
         Assert.Equal({"Topic posted sucessfully"}, Run(Sub() Click(Forms.InputPosts.CxButtonControl2)))
         Assert.Equal(name, CStr(Scalar("SELECT Name FROM ForumTopics WHERE Topic=@p0", "Topic " & tag & vbCrLf & "two")))
         Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM ForumTopics WHERE Topic=@p0", "Short" & tag.Substring(0, 5))))
