@@ -8,10 +8,10 @@ cd "$(dirname "$0")"
 root=handheld
 mkdir -p "$root/windows" "$root/web"
 cp stubs/iexplore/bin/Debug/net48/iexplore.exe "$root/windows/"
-[ -f "$root/galnotix.db" ] || cat 001_GalnoTix/src/Database/schema.sql 001_GalnoTix/src/Database/sample.sql > "$root/new.sql"
+[ -f "$root/galnotix.db" ] || cat GalnoTix/src/Database/schema.sql GalnoTix/src/Database/sample.sql > "$root/new.sql"
 dotnet stubs/SqlServerStandIn/bin/Debug/net10.0/SqlServerStandIn.dll 1433 "$root/galnotix.db" "$root/new.sql" & sql=$!
 python3 -m http.server 8080 --bind 127.0.0.1 --directory "$root/web" >/dev/null 2>&1 & web=$!
 trap 'kill $sql $web' EXIT
 sleep 2
 cd "$root"
-MONO_IOMAP=all mono ../001_GalnoTix/src/bin/Debug/net48/GalnoTix.exe
+MONO_IOMAP=all mono ../GalnoTix/src/bin/Debug/net48/GalnoTix.exe

@@ -56,7 +56,7 @@ Friend Module Harness
         GalnoTix.My.Settings.Item("urlhead") = "http://127.0.0.1:" & FreePort() & "/"
         sqlServer = Process.Start(New ProcessStartInfo("dotnet", String.Join(" ", {
             Path.Combine(Repo, "stubs", "SqlServerStandIn", "bin", "Debug", "net10.0", "SqlServerStandIn.dll"), port,
-            Path.Combine(Root, "galnotix.db"), Path.Combine(Repo, "001_GalnoTix", "src", "Database", "schema.sql")})) With {.UseShellExecute = False})
+            Path.Combine(Root, "galnotix.db"), Path.Combine(Repo, "GalnoTix", "src", "Database", "schema.sql")})) With {.UseShellExecute = False})
         AddHandler AppDomain.CurrentDomain.DomainUnload, Sub(s, e) StopServers()
         AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(s, e) StopServers()
         For tries As Integer = 1 To 100
