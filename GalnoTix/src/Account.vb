@@ -41,7 +41,7 @@ Public Class Account
 
             'check if the new username has already been taken
 
-            Dim c As New SqlCommand
+            Dim c As SqlCommand
             Dim cmdString As String
             Dim reader As SqlDataReader
 
@@ -120,7 +120,7 @@ Public Class Account
 
             'update email against database
 
-            Dim c As New SqlCommand
+            Dim c As SqlCommand
 
             Dim cmdString As String
 
@@ -184,7 +184,7 @@ Public Class Account
 
             'update location against database
 
-            Dim c As New SqlCommand
+            Dim c As SqlCommand
             Dim cmdString As String
 
             c = galnotixcon.CreateCommand

@@ -200,7 +200,7 @@ Public Class InputPosts
 
             'Add the comment to the Comments DB
             '----------------------------------
-            Dim cmd As New SqlCommand
+            Dim cmd As SqlCommand
             Dim sql As String
 
             ' The command runs on the shared galnotixcon connection, which must already be open.
@@ -287,7 +287,7 @@ Public Class InputPosts
             ' One value fills both SubDate and LastPostDate, so a topic with no replies has equal
             ' dates.
             postdate = getservertime()
-            Dim cmd As New SqlCommand
+            Dim cmd As SqlCommand
             Dim sql As String
 
             cmd = galnotixcon.CreateCommand
@@ -495,7 +495,7 @@ Public Class InputPosts
             ' post.
             noofposts = GetNoOfPostsFromTopic(ViewPosts.TopicID)
 
-            Dim cmd As New SqlCommand
+            Dim cmd As SqlCommand
             Dim sql As String
 
             cmd = galnotixcon.CreateCommand
@@ -609,7 +609,7 @@ Public Class InputPosts
             End If
             'Add the comment to the AppComments DB
             '-------------------------------------
-            Dim cmd As New SqlCommand
+            Dim cmd As SqlCommand
             Dim sql As String
 
             cmd = galnotixcon.CreateCommand

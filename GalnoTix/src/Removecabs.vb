@@ -45,17 +45,17 @@ Public Class Removecabs
 
     Public Function scanfiles(ByVal dirpath As String) As Boolean
         Dim cabfound As Boolean = False
-        Dim files As String
-        Dim file As String()
-        file = System.IO.Directory.GetFiles(dirpath, "*.cab")
-        For Each files In file
+        Dim file As String
+        Dim files As String()
+        files = System.IO.Directory.GetFiles(dirpath, "*.cab")
+        For Each file In files
             ' The array always has a free slot at cabfile(filecounter) because it grows by one
             ' after each add, so its length is filecounter + 1.
-            cabfile(filecounter) = files
+            cabfile(filecounter) = file
             filecounter = filecounter + 1
             cabfound = True
             ReDim Preserve cabfile(filecounter)
-        Next files
+        Next file
 
         If cabfound = True Then
             Return True

@@ -25,7 +25,7 @@ Public Class ReportApp
             End If
         End If
 
-        Dim oCmd As New SqlClient.SqlCommand
+        Dim oCmd As SqlClient.SqlCommand
         Dim ProblemText As String = ""
 
 

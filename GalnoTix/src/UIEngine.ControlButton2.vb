@@ -183,11 +183,11 @@ Partial Module UIEngine
                         listitem.ResourceAssembly = .GetType.Assembly
                         listitem.ShowItemIcon = True
 
-                        Dim picString As Bitmap
+                        Dim thumb As Bitmap
                         Dim bytarray() As Byte
 
-                        picString = loadimagetolistbox(urlhead + table_apps.Tables(tablename).Rows(p_apps).Item("Pic"))
-                        bytarray = bitmpatoarray(picString)
+                        thumb = loadimagetolistbox(urlhead + table_apps.Tables(tablename).Rows(p_apps).Item("Pic"))
+                        bytarray = bitmpatoarray(thumb)
                         listitem.ItemIconAlpha = mirabyte.Mobile.TouchControls.AlphaImageClass.GetAlphaImageFromBytes(bytarray)
                         Dim r1 As Integer
                         Dim c1 As Integer
@@ -317,11 +317,11 @@ Partial Module UIEngine
                         listitem.ResourceAssembly = .GetType.Assembly
                         listitem.ShowItemIcon = True
 
-                        Dim picString As Bitmap
+                        Dim thumb As Bitmap
                         Dim bytarray() As Byte
 
-                        picString = loadimagetolistbox(urlhead + table_apps.Tables(tablename).Rows(p_apps).Item("Pic"))
-                        bytarray = bitmpatoarray(picString)
+                        thumb = loadimagetolistbox(urlhead + table_apps.Tables(tablename).Rows(p_apps).Item("Pic"))
+                        bytarray = bitmpatoarray(thumb)
                         listitem.ItemIconAlpha = mirabyte.Mobile.TouchControls.AlphaImageClass.GetAlphaImageFromBytes(bytarray)
                         Dim r1 As Integer
                         Dim c1 As Integer
@@ -515,11 +515,11 @@ Partial Module UIEngine
                         listitem.ResourceAssembly = .GetType.Assembly
                         listitem.ShowItemIcon = True
 
-                        Dim picString As Bitmap
+                        Dim thumb As Bitmap
                         Dim bytarray() As Byte
 
-                        picString = loadimagetolistbox(urlhead + wallpaper_table.Tables("wallpapers").Rows(p_wallpaper).Item("ImageThumb"))
-                        bytarray = bitmpatoarray(picString)
+                        thumb = loadimagetolistbox(urlhead + wallpaper_table.Tables("wallpapers").Rows(p_wallpaper).Item("ImageThumb"))
+                        bytarray = bitmpatoarray(thumb)
                         listitem.ItemIconAlpha = mirabyte.Mobile.TouchControls.AlphaImageClass.GetAlphaImageFromBytes(bytarray)
 
                         .TouchListBoxMain.Items.Add(listitem)
@@ -586,9 +586,7 @@ Partial Module UIEngine
 
                         If Not StreamToFile Is Nothing Then StreamToFile.Close()
 
-                        Dim mycommand As New SqlCommand
-
-                        mycommand = galnotixcon.CreateCommand
+                        Dim mycommand As SqlCommand = galnotixcon.CreateCommand
 
                         Dim cmdSql As String
 

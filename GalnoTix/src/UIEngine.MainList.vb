@@ -315,11 +315,11 @@ Partial Module UIEngine
                 If .TouchListBoxMain.SelectedIndex = 5 Then
 
                     Dim mem As String = ""
-                    Dim totalbytesoncount As Int64
-                    Dim totalbytesneeded As Int64
-                    Dim GB, MB As Decimal
+                    Dim totalbytes As Int64
+                    Dim totalfreebytes As Int64
+                    Dim totalmb, freemb As Decimal
                     Dim alloc As Decimal
-                    Dim freebytestocaller, freebytestocaller2 As Int64
+                    Dim freebytestocaller, freeperc As Int64
 
                     calc_mem()
                     Select Case ISOLangCode
@@ -339,56 +339,54 @@ Partial Module UIEngine
                             mem = mem & "Memory" & vbCr & "Available " & mem_total & vbCr & "Free " & mem_avail & " (" & (100 - mem_perc).ToString & " %)" & vbCr & vbCr
                     End Select
 
-                    GetDiskFreeSpaceEx(vbNullString, freebytestocaller, totalbytesoncount, totalbytesneeded)
-                    GB = totalbytesoncount / 1000000
-                    MB = totalbytesneeded / 1000000
-                    alloc = ((100) / GB) * MB
-                    freebytestocaller2 = Convert.ToInt64(alloc)
+                    GetDiskFreeSpaceEx(vbNullString, freebytestocaller, totalbytes, totalfreebytes)
+                    totalmb = totalbytes / 1000000
+                    freemb = totalfreebytes / 1000000
+                    alloc = ((100) / totalmb) * freemb
+                    freeperc = Convert.ToInt64(alloc)
 
                     Select Case ISOLangCode
                         Case "es"
-                            mem = mem & "Dispositivo de almacenamiento de información" & vbCr & "Disponible " & Format(GB, "####.0") & " MB" & vbCr & "Libre " & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)" & vbCr & vbCr
+                            mem = mem & "Dispositivo de almacenamiento de información" & vbCr & "Disponible " & Format(totalmb, "####.0") & " MB" & vbCr & "Libre " & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)" & vbCr & vbCr
                         Case "fr"
-                            mem = mem & "Périphérique de stockage" & vbCr & "Disponible " & Format(GB, "####.0") & " MB" & vbCr & "Libre " & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)" & vbCr & vbCr
+                            mem = mem & "Périphérique de stockage" & vbCr & "Disponible " & Format(totalmb, "####.0") & " MB" & vbCr & "Libre " & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)" & vbCr & vbCr
                         Case "de"
-                            mem = mem & "Gerätespeicher" & vbCr & "verfügbar " & Format(GB, "####.0") & " MB" & vbCr & "Frei " & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)" & vbCr & vbCr
+                            mem = mem & "Gerätespeicher" & vbCr & "verfügbar " & Format(totalmb, "####.0") & " MB" & vbCr & "Frei " & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)" & vbCr & vbCr
                         Case "nl"
-                            mem = mem & "Opslag apparaat" & vbCr & "Beschikbaar " & Format(GB, "####.0") & " MB" & vbCr & "Gratis " & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)" & vbCr & vbCr
+                            mem = mem & "Opslag apparaat" & vbCr & "Beschikbaar " & Format(totalmb, "####.0") & " MB" & vbCr & "Gratis " & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)" & vbCr & vbCr
                         Case "it"
-                            mem = mem & "Dispositivo di archiviazione" & vbCr & "disponibili " & Format(GB, "####.0") & " MB" & vbCr & "Libero" & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)" & vbCr & vbCr
+                            mem = mem & "Dispositivo di archiviazione" & vbCr & "disponibili " & Format(totalmb, "####.0") & " MB" & vbCr & "Libero" & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)" & vbCr & vbCr
                         Case "ru"
-                            mem = mem & "устройство хранения" & vbCr & "доступные " & Format(GB, "####.0") & " MB" & vbCr & "бесплатно " & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)" & vbCr & vbCr
+                            mem = mem & "устройство хранения" & vbCr & "доступные " & Format(totalmb, "####.0") & " MB" & vbCr & "бесплатно " & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)" & vbCr & vbCr
                         Case Else
-                            mem = mem & "Device Storage" & vbCr & "Available " & Format(GB, "####.0") & " MB" & vbCr & "Free " & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)" & vbCr & vbCr
+                            mem = mem & "Device Storage" & vbCr & "Available " & Format(totalmb, "####.0") & " MB" & vbCr & "Free " & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)" & vbCr & vbCr
                     End Select
 
                     ' Storage Card Info
                     getstoragecard()
                     If storagecard <> "" Then
-                        Dim s As String
-                        s = storagecard
                         freebytestocaller = 0
-                        GetDiskFreeSpaceEx(s, freebytestocaller, totalbytesoncount, totalbytesneeded)
-                        GB = totalbytesoncount / 1000000
-                        MB = totalbytesneeded / 1000000
-                        alloc = ((100) / GB) * MB
-                        freebytestocaller2 = Convert.ToInt64(alloc)
+                        GetDiskFreeSpaceEx(storagecard, freebytestocaller, totalbytes, totalfreebytes)
+                        totalmb = totalbytes / 1000000
+                        freemb = totalfreebytes / 1000000
+                        alloc = ((100) / totalmb) * freemb
+                        freeperc = Convert.ToInt64(alloc)
 
                         Select Case ISOLangCode
                             Case "es"
-                                mem = mem & "Tarjeta de almacenamiento" & vbCr & "Disponible " & Format(GB, "####.0") & " MB" & vbCr & "Libre " & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)"
+                                mem = mem & "Tarjeta de almacenamiento" & vbCr & "Disponible " & Format(totalmb, "####.0") & " MB" & vbCr & "Libre " & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)"
                             Case "fr"
-                                mem = mem & "Carte de stockage" & vbCr & "Disponible " & Format(GB, "####.0") & " MB" & vbCr & "Libre " & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)"
+                                mem = mem & "Carte de stockage" & vbCr & "Disponible " & Format(totalmb, "####.0") & " MB" & vbCr & "Libre " & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)"
                             Case "de"
-                                mem = mem & "Speicherkarte" & vbCr & "verfügbar " & Format(GB, "####.0") & " MB" & vbCr & "Frei " & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)"
+                                mem = mem & "Speicherkarte" & vbCr & "verfügbar " & Format(totalmb, "####.0") & " MB" & vbCr & "Frei " & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)"
                             Case "nl"
-                                mem = mem & "Opslag kaart" & vbCr & "Beschikbaar " & Format(GB, "####.0") & " MB" & vbCr & "Gratis " & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)"
+                                mem = mem & "Opslag kaart" & vbCr & "Beschikbaar " & Format(totalmb, "####.0") & " MB" & vbCr & "Gratis " & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)"
                             Case "it"
-                                mem = mem & "Scheda di memoria" & vbCr & "disponibili " & Format(GB, "####.0") & " MB" & vbCr & "Libero" & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)"
+                                mem = mem & "Scheda di memoria" & vbCr & "disponibili " & Format(totalmb, "####.0") & " MB" & vbCr & "Libero" & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)"
                             Case "ru"
-                                mem = mem & "карты памяти" & vbCr & "доступные " & Format(GB, "####.0") & " MB" & vbCr & "бесплатно " & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)"
+                                mem = mem & "карты памяти" & vbCr & "доступные " & Format(totalmb, "####.0") & " MB" & vbCr & "бесплатно " & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)"
                             Case Else
-                                mem = mem & "Storage Card" & vbCr & "Available " & Format(GB, "####.0") & " MB" & vbCr & "Free " & Format(MB, "####.0") & " MB (" & Int(freebytestocaller2).ToString & "%)"
+                                mem = mem & "Storage Card" & vbCr & "Available " & Format(totalmb, "####.0") & " MB" & vbCr & "Free " & Format(freemb, "####.0") & " MB (" & freeperc.ToString & "%)"
                         End Select
 
                         TouchControls.Dialogs.GlassDialog.Font = New Font("Arial", 7, FontStyle.Regular)
@@ -1027,7 +1025,7 @@ Partial Module UIEngine
 
                 ' leaderboard ''
                 If .TouchListBoxMain.SelectedIndex = 2 Then
-                    Dim cmd As New SqlClient.SqlCommand
+                    Dim cmd As SqlClient.SqlCommand
                     Dim sql As String
                     Dim dataread As SqlClient.SqlDataReader
                     cmd = galnotixcon.CreateCommand()
@@ -1082,7 +1080,6 @@ Partial Module UIEngine
                     Dim sql As String
                     Dim dataread As SqlClient.SqlDataReader
                     Dim cmd As SqlClient.SqlCommand
-                    cmd = New SqlClient.SqlCommand
                     cmd = galnotixcon.CreateCommand()
                     sql = "SELECT COUNT(*) FROM Users"
                     cmd.CommandText = sql

@@ -76,7 +76,7 @@ Partial Module UIEngine
             form.TouchListBoxMain.Items.Clear()
             Dim item As TouchListBox.TouchListItem
             Dim rating, ratings As Integer
-            Dim form_sqlimage As Bitmap
+            Dim thumb As Bitmap
             Dim buffer() As Byte
 
             For no As Integer = 1 To nooftitles
@@ -93,9 +93,9 @@ Partial Module UIEngine
                     item.ResourceAssembly = form.GetType.Assembly
                     item.ShowItemIcon = True
 
-                    form_sqlimage = loadimagetolistbox(urlhead + table_apps.Tables.Item(tablename).Rows(p_apps).Item("Pic"))
+                    thumb = loadimagetolistbox(urlhead + table_apps.Tables.Item(tablename).Rows(p_apps).Item("Pic"))
 
-                    buffer = bitmpatoarray(form_sqlimage)
+                    buffer = bitmpatoarray(thumb)
                     item.ItemIconAlpha = AlphaImageClass.GetAlphaImageFromBytes(buffer)
 
                     rating = table_apps.Tables.Item(tablename).Rows(p_apps).Item("Rating") 'get current rating
@@ -276,7 +276,7 @@ Partial Module UIEngine
 
                 form.TouchListBoxMain.Items.Clear()
                 Dim item As TouchListBox.TouchListItem
-                Dim form_sqlimage As Bitmap
+                Dim thumb As Bitmap
                 Dim buffer() As Byte
 
                 For no As Integer = 1 To noofwallpapers
@@ -289,8 +289,8 @@ Partial Module UIEngine
                         item.SubText = wallpaper_table.Tables.Item("wallpapers").Rows(p_wallpaper).Item("Downloads").ToString & " Downloads"
                         item.ResourceAssembly = form.GetType.Assembly
                         item.ShowItemIcon = True
-                        form_sqlimage = loadimagetolistbox(urlhead + wallpaper_table.Tables.Item("wallpapers").Rows(p_wallpaper).Item("ImageThumb"))
-                        buffer = bitmpatoarray(form_sqlimage)
+                        thumb = loadimagetolistbox(urlhead + wallpaper_table.Tables.Item("wallpapers").Rows(p_wallpaper).Item("ImageThumb"))
+                        buffer = bitmpatoarray(thumb)
                         item.ItemIconAlpha = AlphaImageClass.GetAlphaImageFromBytes(buffer)
 
                         form.TouchListBoxMain.Items.Add(item)
@@ -497,8 +497,7 @@ Partial Module UIEngine
 
                     'count download if cancel was not pressed
 
-                    Dim command As SqlCommand = New SqlCommand
-                    command = galnotixcon.CreateCommand()
+                    Dim command As SqlCommand = galnotixcon.CreateCommand()
                     Dim strSQL As String = "UPDATE MainApps SET Downloads=@Downloads WHERE Recno=@Recno"
                     command.CommandText = strSQL
                     command.Parameters.AddWithValue("@Downloads", currentcount("SELECT Downloads FROM MainApps WHERE Recno=@ID", table_apps.Tables.Item(tablename).Rows(uiform.rowno).Item("Recno"), table_apps.Tables.Item(tablename).Rows(uiform.rowno).Item("Downloads")) + 1)

@@ -103,7 +103,7 @@ Partial Module UIEngine
                             ' must hold at least nooftitles + 1 entries.
                             titlearray(counter) = p_apps
                             titleitem.Text = CStr(table_apps.Tables(tablename).Rows(p_apps).Item("Title") + " " + table_apps.Tables(tablename).Rows(p_apps).Item("Version"))
-                            titleitem.SubText = CStr(table_apps.Tables(tablename).Rows(p_apps).Item("Downloads").ToString) & " Downloads"
+                            titleitem.SubText = table_apps.Tables(tablename).Rows(p_apps).Item("Downloads").ToString & " Downloads"
                             titleitem.ShowCategoryIcon = True
                             ' Item icons are looked up in the form's assembly, under names built
                             ' from appname below.
@@ -332,7 +332,7 @@ Partial Module UIEngine
                             ' in "wallpapers".
                             wallpaperarray(intCount) = p_wallpaper
                             myitem.Text = CStr(wallpaper_table.Tables("wallpapers").Rows(p_wallpaper).Item("Description"))
-                            myitem.SubText = CStr(wallpaper_table.Tables("wallpapers").Rows(p_wallpaper).Item("Downloads").ToString) & " Downloads"
+                            myitem.SubText = wallpaper_table.Tables("wallpapers").Rows(p_wallpaper).Item("Downloads").ToString & " Downloads"
                             myitem.ResourceAssembly = UIForm.GetType().Assembly
                             myitem.ShowItemIcon = True
 

@@ -205,8 +205,7 @@ Partial Module UIEngine
                         ' enabled.
                         Dim cmd As New SqlCommand
 
-                        Dim cmdtext As String = "SELECT NoofPosts FROM ForumTopics WHERE TopicID=@TopicID"
-                        cmd.CommandText = cmdtext
+                        cmd.CommandText = "SELECT NoofPosts FROM ForumTopics WHERE TopicID=@TopicID"
                         cmd.Connection = galnotixcon
                         cmd.Parameters.AddWithValue("@TopicID", table_topics.Tables("Topics").Rows(p_topics).Item("TopicID"))
 
@@ -278,8 +277,7 @@ Partial Module UIEngine
                 ' adding rows to an old one.
                 wallpaper_table.Tables.Clear()
                 ' The server sorts the rows, so row order is the display order.
-                Dim sqlquery As String = "SELECT * FROM Wallpapers ORDER BY Downloads DESC"
-                Dim data As New SqlDataAdapter(sqlquery, galnotixcon)
+                Dim data As New SqlDataAdapter("SELECT * FROM Wallpapers ORDER BY Downloads DESC", galnotixcon)
                 Try
                     data.Fill(wallpaper_table, "wallpapers")
 

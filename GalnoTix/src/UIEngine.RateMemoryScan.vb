@@ -15,8 +15,7 @@ Partial Module UIEngine
             oldrates = oldrates + 1
             Ratingamnt = Ratingamnt + rateno
 
-            Dim sqlrating As New System.Data.SqlClient.SqlCommand
-            sqlrating = galnotixcon.CreateCommand
+            Dim sqlrating As System.Data.SqlClient.SqlCommand = galnotixcon.CreateCommand
             Dim sqlquery As String = "UPDATE MainApps SET Rating=@Rating,Ratingamnt=@Ratingamnt,Actualrating=@Actualrating WHERE Recno=@Recno "
             sqlrating.CommandText = sqlquery
             sqlrating.Parameters.AddWithValue("@Rating", oldrates.ToString)

@@ -137,7 +137,7 @@ Public Class UIForm
             PictureBoxScr.Width = Me.Width
             ' Images larger than the picture box are shrunk to fit. Smaller ones are centred at
             ' their own size.
-            If CType(scrshot, Image).Width > PictureBoxScr.Width Or CType(scrshot, Image).Height > PictureBoxScr.Height Then 'Set size mode of image
+            If scrshot.Width > PictureBoxScr.Width Or scrshot.Height > PictureBoxScr.Height Then 'Set size mode of image
                 PictureBoxScr.SizeMode = PictureBoxSizeMode.StretchImage
             Else
                 PictureBoxScr.SizeMode = PictureBoxSizeMode.CenterImage

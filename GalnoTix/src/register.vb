@@ -131,16 +131,15 @@ Public Class register
         Labelstatus.Visible = True
         Labelstatus.Refresh()
 
-        Dim cmyddba As SqlClient.SqlCommand = New SqlClient.SqlCommand
-        cmyddba = galnotixcon.CreateCommand
-        Dim sbylina As String = "SELECT * FROM Users WHERE Username=@tryUsername"
-        cmyddba.CommandText = sbylina
-        cmyddba.Parameters.AddWithValue("@tryUsername", TextBoxUserName.Text)
+        Dim cmd As SqlClient.SqlCommand = galnotixcon.CreateCommand
+        Dim sql As String = "SELECT * FROM Users WHERE Username=@tryUsername"
+        cmd.CommandText = sql
+        cmd.Parameters.AddWithValue("@tryUsername", TextBoxUserName.Text)
         ' SqlConnection allows only one open reader at a time. The reader must be closed on both
         ' branches before the same connection runs the INSERT.
-        Dim olesysor As SqlClient.SqlDataReader
+        Dim reader As SqlClient.SqlDataReader
         Try
-            olesysor = cmyddba.ExecuteReader()
+            reader = cmd.ExecuteReader()
         Catch ex As Exception
             MSGserver_connectionerror()
             Labelstatus.Visible = False
@@ -149,7 +148,7 @@ Public Class register
         End Try
 
         ' Any row with this username counts as taken.
-        If olesysor.Read Then
+        If reader.Read Then
             'this name has already been used
             Select Case ISOLangCode
                 Case "es"
@@ -169,46 +168,46 @@ Public Class register
             End Select
             Labelstatus.Visible = False
             Me.MenuItem2.Enabled = True
-            olesysor.Close()
+            reader.Close()
 
             Exit Sub
         Else
-            olesysor.Close()
+            reader.Close()
         End If
 
 
         ' The command object is reused, so @tryUsername from the lookup stays in its Parameters
         ' collection. The INSERT text does not refer to it.
-        sbylina = _
+        sql = _
             "INSERT INTO Users (Username, Location, Email,AdminLevel, LogCount, Age, Gender, CXDollars, DownloadSpeed,CXBalance) VALUES (@Username, @Location, @EMail,@AdminLevel, @LogCount, @Age, @Gender, @CXDollars,  @DownloadSpeed,@CXBalance)"
-        cmyddba.CommandText = sbylina
-        cmyddba.Connection = galnotixcon
+        cmd.CommandText = sql
+        cmd.Connection = galnotixcon
 
-        cmyddba.Parameters.AddWithValue("@Username", TextBoxUserName.Text)
+        cmd.Parameters.AddWithValue("@Username", TextBoxUserName.Text)
         ' SelectedItem is the list entry exactly as listed, including trailing spaces on several
         ' countries, e.g. "OMAN   ".
-        cmyddba.Parameters.AddWithValue("@Location", ComboBoxLocation.SelectedItem)
-        cmyddba.Parameters.AddWithValue("@Email", TextBoxemail.Text)
+        cmd.Parameters.AddWithValue("@Location", ComboBoxLocation.SelectedItem)
+        cmd.Parameters.AddWithValue("@Email", TextBoxemail.Text)
         ' Every new member starts with these fixed values. Age is the chosen list string, "12" to
         ' "99".
-        cmyddba.Parameters.AddWithValue("@AdminLevel", "0")
-        cmyddba.Parameters.AddWithValue("@LogCount", "0")
-        cmyddba.Parameters.AddWithValue("@Age", ComboBoxAge.SelectedItem)
-        cmyddba.Parameters.AddWithValue("@CXDollars", "0")
-        cmyddba.Parameters.AddWithValue("@DownloadSpeed", "std")
-        cmyddba.Parameters.AddWithValue("@CXBalance", "0")
+        cmd.Parameters.AddWithValue("@AdminLevel", "0")
+        cmd.Parameters.AddWithValue("@LogCount", "0")
+        cmd.Parameters.AddWithValue("@Age", ComboBoxAge.SelectedItem)
+        cmd.Parameters.AddWithValue("@CXDollars", "0")
+        cmd.Parameters.AddWithValue("@DownloadSpeed", "std")
+        cmd.Parameters.AddWithValue("@CXBalance", "0")
 
         ' The check above makes sure one button is checked, so Else always means Male.
         If Radiobuttonfemale.Checked = True Then
-            cmyddba.Parameters.AddWithValue("@Gender", "Female")
+            cmd.Parameters.AddWithValue("@Gender", "Female")
         Else
-            cmyddba.Parameters.AddWithValue("@Gender", "Male")
+            cmd.Parameters.AddWithValue("@Gender", "Male")
         End If
 
         Try
             ' Every failure of the insert, whatever its cause, shows the same connection message
             ' and returns the form to its editable state.
-            cmyddba.ExecuteNonQuery()
+            cmd.ExecuteNonQuery()
         Catch myex As Exception
             Select Case ISOLangCode
                 Case "es"

@@ -8,7 +8,7 @@ Module vars
     ''' Module fields are initialised the first time any member of vars is used. appname then holds
     ''' the executing assembly's simple name, without version or file extension.
     ''' </summary>
-    Public appname As String = Reflection.Assembly.GetExecutingAssembly().GetName().Name.ToString()
+    Public appname As String = Reflection.Assembly.GetExecutingAssembly().GetName().Name
     ''' <summary>
     ''' Directory part of the assembly's CodeBase, taken once alongside the other module fields and
     ''' not recomputed afterwards.
