@@ -6,7 +6,7 @@ Module Program
     ''' <summary>
     ''' The login form.
     ''' </summary>
-    Public fsplash As startup
+    Public fstartup As startup
 
     Public Sub Main()
         SplashScreenform.Show()
@@ -26,8 +26,8 @@ Module Program
             MSGserver_connectionerror()
             Return
         End Try
-        fsplash = New startup
-        fsplash.Show()
+        fstartup = New startup
+        fstartup.Show()
         Application.Run()
     End Sub
 End Module

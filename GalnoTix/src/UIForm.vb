@@ -42,7 +42,7 @@ Public Class UIForm
         ' The form is shown and painted before the earlier forms are disposed.
         Me.Show()
         Me.Refresh()
-        fsplash.Dispose()
+        fstartup.Dispose()
         register.Dispose()
         license.Dispose()
     End Sub

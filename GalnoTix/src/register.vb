@@ -6,10 +6,10 @@ Public Class register
     ''' if it is shown again.
     ''' </summary>
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
-        fsplash.Show()
-        fsplash.BringToFront()
-        fsplash.Refresh()
-        fsplash.TextBoxUserName.Focus()
+        fstartup.Show()
+        fstartup.BringToFront()
+        fstartup.Refresh()
+        fstartup.TextBoxUserName.Focus()
         Me.Hide()
     End Sub
 
@@ -269,13 +269,13 @@ Public Class register
         End Select
 
 
-        ' The new name and e-mail are copied to fsplash so they do not have to be typed again
+        ' The new name and e-mail are copied to fstartup so they do not have to be typed again
         ' there. OK is left disabled because this form is hidden next.
-        fsplash.TextBoxUserName.Text = TextBoxUserName.Text
-        fsplash.TextBoxemail.Text = TextBoxemail.Text
-        fsplash.Show()
-        fsplash.BringToFront()
-        fsplash.Refresh()
+        fstartup.TextBoxUserName.Text = TextBoxUserName.Text
+        fstartup.TextBoxemail.Text = TextBoxemail.Text
+        fstartup.Show()
+        fstartup.BringToFront()
+        fstartup.Refresh()
         Me.Hide()
 
     End Sub

@@ -142,7 +142,7 @@ Friend Module Harness
         Else
             mainAgain.Set()
         End If
-        WaitFor(Function() GalnoTix.Program.fsplash IsNot Nothing AndAlso Not GalnoTix.Program.fsplash.IsDisposed AndAlso GalnoTix.Program.fsplash.Visible)
+        WaitFor(Function() GalnoTix.Program.fstartup IsNot Nothing AndAlso Not GalnoTix.Program.fstartup.IsDisposed AndAlso GalnoTix.Program.fstartup.Visible)
     End Sub
 
     ''' <summary>
@@ -226,9 +226,9 @@ Friend Module Harness
     Public Function LogIn(ByVal name As String, Optional ByVal email As String = Nothing) As List(Of String)
         ShowLogin()
         Return Run(Sub()
-                       GalnoTix.Program.fsplash.TextBoxUserName.Text = name
-                       GalnoTix.Program.fsplash.TextBoxemail.Text = If(email, name & "@example.com")
-                       Click(GalnoTix.Program.fsplash.PictureBox2)
+                       GalnoTix.Program.fstartup.TextBoxUserName.Text = name
+                       GalnoTix.Program.fstartup.TextBoxemail.Text = If(email, name & "@example.com")
+                       Click(GalnoTix.Program.fstartup.PictureBox2)
                    End Sub)
     End Function
 
@@ -237,9 +237,9 @@ Friend Module Harness
     ''' </summary>
     Public Sub ShowLogin()
         Run(Sub()
-                If GalnoTix.Program.fsplash.IsDisposed Then
-                    GalnoTix.Program.fsplash = New GalnoTix.startup
-                    GalnoTix.Program.fsplash.Show()
+                If GalnoTix.Program.fstartup.IsDisposed Then
+                    GalnoTix.Program.fstartup = New GalnoTix.startup
+                    GalnoTix.Program.fstartup.Show()
                 End If
             End Sub)
     End Sub

@@ -28,7 +28,7 @@ Public Class LoginTests
         NewUser("carol")
         Assert.Equal({"Username not found"}, LogIn("nobody"))
         Assert.Equal({"Email not found"}, LogIn("carol", "carol@elsewhere.com"))
-        Run(Sub() Assert.True(GalnoTix.Program.fsplash.Visible))
+        Run(Sub() Assert.True(GalnoTix.Program.fstartup.Visible))
     End Sub
 
     <Fact>
@@ -36,9 +36,9 @@ Public Class LoginTests
         Dim remembered As String = Path.Combine(windows, "cbloginsys35.dat")
         ShowLogin()
         Run(Sub()
-                GalnoTix.Program.fsplash.TextBoxUserName.Text = "dave"
-                GalnoTix.Program.fsplash.TextBoxemail.Text = "dave@example.com"
-                Click(GalnoTix.Program.fsplash.CheckBoxremember)
+                GalnoTix.Program.fstartup.TextBoxUserName.Text = "dave"
+                GalnoTix.Program.fstartup.TextBoxemail.Text = "dave@example.com"
+                Click(GalnoTix.Program.fstartup.CheckBoxremember)
             End Sub)
         Assert.Equal({"dave", "dave@example.com"}, File.ReadAllLines(remembered))
         Run(Sub()
@@ -61,7 +61,7 @@ Public Class LoginTests
         NewUser("taken")
         Dim form As GalnoTix.register = Nothing
         Run(Sub()
-                GalnoTix.Program.fsplash.MenuItem2.PerformClick()
+                GalnoTix.Program.fstartup.MenuItem2.PerformClick()
                 form = Forms.register
                 Assert.True(form.Visible)
             End Sub)
@@ -91,10 +91,10 @@ Public Class LoginTests
         Assert.Equal({"Registration sucessful"}, submit("evelyn", "eve@example.com"))
         Assert.Equal("OMAN   |30|Female|std|0", Scalar("SELECT Location || '|' || Age || '|' || Gender || '|' || DownloadSpeed || '|' || CXBalance FROM Users WHERE Username='evelyn'"))
         Run(Sub()
-                Assert.Equal("evelyn", GalnoTix.Program.fsplash.TextBoxUserName.Text)
-                Assert.Equal("eve@example.com", GalnoTix.Program.fsplash.TextBoxemail.Text)
+                Assert.Equal("evelyn", GalnoTix.Program.fstartup.TextBoxUserName.Text)
+                Assert.Equal("eve@example.com", GalnoTix.Program.fstartup.TextBoxemail.Text)
             End Sub)
-        Dim again = Run(Sub() GalnoTix.Program.fsplash.MenuItem2.PerformClick())
+        Dim again = Run(Sub() GalnoTix.Program.fstartup.MenuItem2.PerformClick())
         Assert.StartsWith("You have already registered with" & vbCr & "Email 'eve@example.com'", again.Single())
     End Sub
 
@@ -102,7 +102,7 @@ Public Class LoginTests
     Public Sub TermsOpenFromTheLoginForm()
         ShowLogin()
         Run(Sub()
-                Click(GalnoTix.Program.fsplash.Button1)
+                Click(GalnoTix.Program.fstartup.Button1)
                 Assert.True(Forms.license.Visible)
                 Forms.license.Hide()
             End Sub)
