@@ -1,6 +1,3 @@
-#Region "Regions"
-#End Region
-
 Public Class ReportApp
 
 #Region "MenuItem2 - Submit"
@@ -110,5 +107,3 @@ Public Class ReportApp
 
 
 End Class
-#Region "EndNameSpace"
-#End Region
