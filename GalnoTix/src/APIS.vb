@@ -52,15 +52,16 @@ Module APIS
     End Sub
 
     ''' <summary>
-    ''' Total and free bytes of the disk that holds directory; Nothing means the current folder,
-    ''' which stands for the handheld's object store.
+    ''' Total and free bytes of the disk that holds directory, as statvfs gives them (Mono's
+    ''' DriveInfo takes every path for the drive "/"); Nothing means the current folder, which
+    ''' stands for the handheld's object store.
     ''' </summary>
     Public Function GetDiskFreeSpaceEx(ByVal directory As String, ByRef freeBytesAvailable As Long, ByRef totalBytes As Long, ByRef totalFreeBytes As Long) As Boolean
-        Dim drive As New DriveInfo(Path.GetFullPath(If(directory, Environment.CurrentDirectory)))
-        freeBytesAvailable = drive.AvailableFreeSpace
-        totalBytes = drive.TotalSize
-        totalFreeBytes = drive.TotalFreeSpace
-        Return True
+        Dim stat As Mono.Unix.Native.Statvfs
+        GetDiskFreeSpaceEx = Mono.Unix.Native.Syscall.statvfs(Path.GetFullPath(If(directory, Environment.CurrentDirectory)), stat) = 0
+        freeBytesAvailable = CLng(stat.f_bavail * stat.f_frsize)
+        totalBytes = CLng(stat.f_blocks * stat.f_frsize)
+        totalFreeBytes = CLng(stat.f_bfree * stat.f_frsize)
     End Function
 
     ''' <summary>

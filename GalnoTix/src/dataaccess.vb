@@ -222,13 +222,14 @@ Module dataaccess
     End Function
 
     ''' <summary>
-    ''' Sets storagecard to the first root folder whose name contains "Storage Card", or "".
+    ''' Sets storagecard to the first root folder whose name contains "Storage Card", or "": "\"
+    ''' and the folder's name, as the handheld names it (Mono joins listed paths with /).
     ''' </summary>
     Public Sub getstoragecard()
         storagecard = ""
         For Each folder As String In Directory.GetDirectories("\")
             If folder.ToLower.Contains("storage card") Then
-                storagecard = folder
+                storagecard = "\" & Path.GetFileName(folder)
                 Exit For
             End If
         Next

@@ -385,16 +385,33 @@ Public Class AccountDeviceTests
         End Try
     End Sub
 
+    ''' <summary>The size in bytes of the disk that holds folder, as df gives it.</summary>
+    Private Function DiskSize(ByVal folder As String) As Long
+        Using df As Process = Process.Start(New ProcessStartInfo("df", "-B1 --output=size """ & folder & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Return CLng(df.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)(1))
+        End Using
+    End Function
+
     <Fact>
     Public Sub MemoryAndStorageShowThisMachinesFigures()
         NewUser("dvmem")
         Open("dvmem")
         Dim memory As Long = CLng(File.ReadAllLines("/proc/meminfo").First(Function(l) l.StartsWith("MemTotal:")).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)(1)) * 1024
-        Dim disk As Long = New DriveInfo(Root).TotalSize
+        Dim disk As Long = DiskSize(Root)
         Dim shown As List(Of String) = Run(Sub() Pick(UI.TouchListBoxMain, 5))
         Assert.Single(shown)
         Assert.Matches("^Memory\rAvailable " & Regex.Escape(Format(CDec(memory / 1000000), "####.0")) & " MB\rFree [\d.,]+ MB \(\d+ %\)\r\r" &
-                       "Device Storage\rAvailable " & Regex.Escape(Format(CDec(disk / 1000000), "####.0")) & " MB\rFree [\d.,]+ MB \(\d+%\)", shown(0))
+                       "Device Storage\rAvailable " & Regex.Escape(Format(CDec(disk / 1000000), "####.0")) & " MB\rFree [\d.,]+ MB \(\d+%\)\r\r$", shown(0))
+        ' A storage card is a folder at the root, "\Storage Card" on the handheld.
+        Directory.CreateDirectory("/Storage Card")
+        Try
+            Dim card As Long = DiskSize("/Storage Card")
+            shown = Run(Sub() Pick(UI.TouchListBoxMain, 5))
+            Assert.Single(shown)
+            Assert.Matches("\r\rStorage Card\rAvailable " & Regex.Escape(Format(CDec(card / 1000000), "####.0")) & " MB\rFree [\d.,]+ MB \(\d+%\)$", shown(0))
+        Finally
+            Directory.Delete("/Storage Card")
+        End Try
     End Sub
 
     <Fact>
